@@ -1,7 +1,6 @@
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
-Imports System.Drawing.Graphics
 
 ''' <summary>
 ''' Draws the time-axis strip with its scale labels, plus the coloured legend titles for the charts.

@@ -776,7 +776,7 @@ Partial Public Class Form1
         ' Any failure of Process.Start, such as a missing file or no program registered for PDF
         ' files, ends in the same message box. No exception escapes the click handler.
         Try
-            System.Diagnostics.Process.Start(path & "\help\Dralatec MELDATO Motronic ML1-X.pdf")
+            System.Diagnostics.Process.Start(path & "/help/Dralatec MELDATO Motronic ML1-X.pdf")
         Catch
             MsgBox("Could not find MELDATO Performance manual")
         End Try

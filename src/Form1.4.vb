@@ -71,22 +71,14 @@ Partial Public Class Form1
     Dim m_ModemPort As Int32 = 0
     Dim comport As Integer = 1
     ''' <summary>
-    ''' This is the executable's folder including the trailing backslash. For example,
-    ''' "C:\App\tool.exe" has its last "\" at position 7, so Mid takes the first 7 characters and
-    ''' gives "C:\App\".
+    ''' The program's folder, the application domain's base directory, so that the same code finds
+    ''' its files on Windows and under Mono.
     ''' </summary>
-    Dim path As String = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     Dim CheckConnection As Integer = 0
-    'connection shows the connecting form
-    ''' <summary>
-    ''' This field initializer builds the Form3 instance when Form1 is constructed. That happens
-    ''' right after MyBase.New() and before InitializeComponent() runs.
-    ''' </summary>
-    Dim connection As New Form3
-
     'control holds which group of settings are currently being displayed on the screen. It is normally 99
 
-    Public control As Byte = 99
+    Public control As Integer = 99
 
     'nbtable holds the new settings while they are being compared and added. 
     Dim nbtable(45) As Double

@@ -106,7 +106,7 @@ Partial Public Class Form1
 
         'load loading bitmap
 
-        loadface = New TextureBrush(New Bitmap(path & "\images\loadface.gif"))
+        loadface = New TextureBrush(New Bitmap(path & "/images/loadface.gif"))
         calchanged = False
 
         ' ImageList1 must hold at least 15 images and ImageList2 at least 2 for these indexes to

@@ -7,12 +7,12 @@ Public Class Form5
     Dim handIT As New cHands
     'with all of the pictures we are using, we will only need 1 center
     Dim center2 As Object = New PointF(100, 100)
-    Dim path As String = Mid$(Application.ExecutablePath(), 1, InStrRev(Application.ExecutablePath(), "\"))
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     ''' <summary>
     ''' Bitmaps load when the form is constructed; a missing image file throws then.
     ''' </summary>
-    Dim itface As TextureBrush = New TextureBrush(New Bitmap(path & "\images\pwface.jpg"))
-    Dim smallbezel As TextureBrush = New TextureBrush(New Bitmap(path & "\images\smallbezel.jpg"))
+    Dim itface As TextureBrush = New TextureBrush(New Bitmap(path & "/images/pwface.jpg"))
+    Dim smallbezel As TextureBrush = New TextureBrush(New Bitmap(path & "/images/smallbezel.jpg"))
 
     Private Sub Form5_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Do the init stuff here

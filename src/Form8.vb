@@ -28,7 +28,7 @@ Public Class Form8
         Loop Until z = 44
 
         'Graph Constructor
-        Dim graph As New toothtimegraph
+        Dim graph As New LineGraph
         graph.logstart = 0
         graph.zoom = 0
         graph.Height = Panel200.Height
@@ -186,7 +186,7 @@ Public Class Form8
             Loop Until pop = 44
 
             'Graph Constructor
-            Dim graph As New toothtimegraph
+            Dim graph As New LineGraph
             graph.logstart = 0
             graph.zoom = 0
             graph.Height = Panel200.Height

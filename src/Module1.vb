@@ -176,5 +176,36 @@ Module Module1
         showing3d4 = False
     End Sub
     Public showing3d4 As Boolean = False
-  
+
+    ''' <summary>
+    ''' Turns a setting typed in engineering units into the byte the ECU keeps, (text - offset) /
+    ''' scale rounded; text that is not a number, or a byte outside 0 - 255, throws.
+    ''' </summary>
+    Public Function pagevalue(ByVal text As String, ByVal offset As Double, ByVal scale As Double) As Integer
+        Dim value As Integer = CInt((CDbl(text) - offset) / scale)
+        If value < 0 Or value > 255 Then Throw New ArgumentOutOfRangeException("text")
+        Return value
+    End Function
+
+    ''' <summary>
+    ''' Shows a live flag as the dashboard does: "On" on salmon, "Off" on white.
+    ''' </summary>
+    Public Sub showlamp(ByVal lamp As System.Windows.Forms.TextBox, ByVal state As Boolean)
+        If state Then
+            lamp.Text = "On"
+            lamp.BackColor = Color.FromArgb(255, 160, 122)
+        Else
+            lamp.Text = "Off"
+            lamp.BackColor = Color.White
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A temperature in the unit chosen in the preferences: degrees Fahrenheit when celsius is
+    ''' False.
+    ''' </summary>
+    Public Function showtemp(ByVal degrees As Double) As String
+        If celsius Then Return degrees.ToString("0") & " °C"
+        Return (degrees * 9 / 5 + 32).ToString("0") & " °F"
+    End Function
 End Module

@@ -18,10 +18,9 @@ Public Class afr
 
     Public Event closedform()
     ''' <summary>
-    ''' Keeps everything up to and including the last backslash, so path ends with the folder
-    ''' separator.
+    ''' The program's folder, the application domain's base directory.
     ''' </summary>
-    Dim path As String = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     Dim handafr1 As New cHands
     Dim handafr2 As New cHands
     Dim center2 = New PointF(100, 100)
@@ -30,8 +29,8 @@ Public Class afr
     ''' <summary>
     ''' Loaded while the form is constructed, so a missing image file fails the constructor.
     ''' </summary>
-    Dim smallbezel As New TextureBrush(New Bitmap(path & "\images\smallbezel.jpg"))
-    Dim afrface As New TextureBrush(New Bitmap(path & "\images\afr1face.gif"))
+    Dim smallbezel As New TextureBrush(New Bitmap(path & "/images/smallbezel.jpg"))
+    Dim afrface As New TextureBrush(New Bitmap(path & "/images/afr1face.gif"))
 
 
     Private Sub afr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

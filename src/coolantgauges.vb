@@ -1,7 +1,7 @@
 Imports System.Threading
 
 Partial Public Class coolantgauges
-    Dim path As String = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     Dim handcoolantgauges1 As New cHands
     Dim handcoolantgauges2 As New cHands
     Dim center2 = New PointF(100, 100)
@@ -10,9 +10,9 @@ Partial Public Class coolantgauges
     ''' Field initializers run when the form is constructed, so a missing image file makes creating
     ''' this form throw.
     ''' </summary>
-    Dim smallbezel As New TextureBrush(New Bitmap(path & "\images\smallbezel.jpg"))
-    Dim coolantface As New TextureBrush(New Bitmap(path & "\images\coolantface.jpg"))
-    Dim airtempface As New TextureBrush(New Bitmap(path & "\images\airtempface.jpg"))
+    Dim smallbezel As New TextureBrush(New Bitmap(path & "/images/smallbezel.jpg"))
+    Dim coolantface As New TextureBrush(New Bitmap(path & "/images/coolantface.jpg"))
+    Dim airtempface As New TextureBrush(New Bitmap(path & "/images/airtempface.jpg"))
 
     Public Sub New()
         MyBase.New()

@@ -47,9 +47,9 @@ Dim sr As System.IO.StreamReader
 Dim login As System.IO.StreamReader
 
 ''' <summary>
-''' The executable's folder, including the trailing backslash.
+''' The program's folder, the application domain's base directory.
 ''' </summary>
-Dim path As String = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+Dim path As String = AppDomain.CurrentDomain.BaseDirectory
 ''' <summary>
 ''' ctr is the column cursor in drawgraph and runs from 2 to 10.
 ''' </summary>

@@ -17,14 +17,14 @@ Public Class running
     Dim center = New PointF(150, 150)
     Dim center2 = New PointF(100, 100)
     ''' <summary>
-    ''' This keeps the executable's folder up to and including its last backslash.
+    ''' The program's folder, the application domain's base directory.
     ''' </summary>
-    Dim path As String = Microsoft.VisualBasic.Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     ''' <summary>
     ''' A missing image file makes constructing the form throw.
     ''' </summary>
-    Dim revsface As New TextureBrush(New Bitmap(path & "\images\rpmface.gif"))
-    Dim rpmbezel As New TextureBrush(New Bitmap(path & "\images\largebezel.jpg"))
+    Dim revsface As New TextureBrush(New Bitmap(path & "/images/rpmface.gif"))
+    Dim rpmbezel As New TextureBrush(New Bitmap(path & "/images/largebezel.jpg"))
     Dim t As System.Threading.Thread
     Dim t2 As System.Threading.Thread
     ''' <summary>

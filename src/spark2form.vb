@@ -10,7 +10,7 @@ Public Class spark2form
     Public Event writebyte()
     Public Event ClosedForm()
     Dim WithEvents mapadjustform As mapadjusts2
-    Private WithEvents spark23dform As spark23d
+    Private spark23dform As Object
 
     Dim lines(8) As Panel
     Dim Buttons(252) As sites
@@ -31,6 +31,30 @@ Public Class spark2form
     Dim rowctr As Integer = 0
     Dim colctr As Integer = 0
     Dim showingmapadjustform As Boolean = False
+    ''' <summary>
+    ''' The page this editor shows, its range and step, and its encoding: page6 in degrees =
+    ''' (value - 40) / 2 here; Form4 and afrtargetmap choose their own page, encoding and 3D view.
+    ''' </summary>
+    Protected sparkpage() As Integer = page6
+    Protected lowest As Double = -20
+    Protected highest As Double = 49
+    Protected stepsize As Double = 0.5
+    Protected rangemessage As String = "Advance value must be -20 to 49 degrees"
+
+    Protected Overridable Function cellvalue(ByVal value As Integer) As Double
+        Return (value - 40) / 2
+    End Function
+
+    Protected Overridable Function pagebyte(ByVal value As Double) As Integer
+        Return CInt(value * 2 + 40)
+    End Function
+
+    Protected Overridable Function new3d() As Form
+        Dim view As New spark23d
+        AddHandler view.closedform, AddressOf closed3dfuel2
+        AddHandler view.keypressed, AddressOf kp3dfuel2
+        Return view
+    End Function
 
 #Region "Setup and close code"
     Private Sub spark2form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -367,25 +391,25 @@ Public Class spark2form
             ' cells, so that the selection survives them.
             If Buttons(i).BackColor.Equals(Color.Yellow) Then
                 If func = 0 Then
-                    Buttons(i).Text = FormatNumber(val, 1)
+                    Buttons(i).Text = FormatNumber(Math.Min(Math.Max(val, lowest), highest), 1)
                 ElseIf func = 1 Then ' add
-                    ' Add and subtract clamp to 49 and -20, the same limits that catchkeys and
-                    ' Button1_Click check.
-                    If (CDbl(Buttons(i).Text) + Convert.ToDouble(val)) < 49 Then
+                    ' Add and subtract clamp to highest and lowest, the same limits that catchkeys
+                    ' and Button1_Click check.
+                    If (CDbl(Buttons(i).Text) + Convert.ToDouble(val)) < highest Then
                         Buttons(i).Text = FormatNumber(CDbl(Buttons(i).Text) + Convert.ToDouble(val), 1)
                     Else
-                        Buttons(i).Text = 49.0#
+                        Buttons(i).Text = highest
                     End If
                 ElseIf func = 2 Then ' subtract
-                    If (CDbl(Buttons(i).Text) - Convert.ToDouble(val)) > -20 Then
+                    If (CDbl(Buttons(i).Text) - Convert.ToDouble(val)) > lowest Then
                         Buttons(i).Text = FormatNumber(CDbl(Buttons(i).Text) - Convert.ToDouble(val), 1)
                     Else
-                        Buttons(i).Text = -20.0#
+                        Buttons(i).Text = lowest
                     End If
                 End If
             End If
         Next
-        ' page6 must be updated before Write is raised, so that handlers see the new values.
+        ' The page must be updated before Write is raised, so that handlers see the new values.
         senddataout()
         RaiseEvent Write()
         If showing3dform Then
@@ -583,12 +607,12 @@ Public Class spark2form
                         min = CInt(Buttons(i).Text)
                     End If
                     If Buttons(i).Text = "" Then
-                        Buttons(i).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                        Buttons(i).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     ' The first out-of-range cell is restored from its stored value, and the throw
                     ' skips sending. Later cells are not checked.
-                    If (CDbl(Buttons(i).Text) > 49) Or (CDbl(Buttons(i).Text) < -20) Then
-                        Buttons(i).Text = ((page6(i) - 40) / 2).ToString
+                    If (CDbl(Buttons(i).Text) > highest) Or (CDbl(Buttons(i).Text) < lowest) Then
+                        Buttons(i).Text = cellvalue(sparkpage(i)).ToString
                         Throw New ArgumentException("Exception")
                     End If
                 Next
@@ -599,14 +623,14 @@ Public Class spark2form
                     spark23dform.update3d()
                 End If
             Catch ex As Exception
-                MessageBox.Show("Advance value must be -20 to 49 degrees", "Check value...", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(rangemessage, "Check value...", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         ElseIf e.KeyCode = upkey Then
             Try
                 ' The test comes before the step, so 48.5 can still reach 49 but nothing goes
                 ' above it.
-                If CDbl(Buttons(keysitey * 18 + keysitex).Text) < 49 Then
-                    Buttons(keysitey * 18 + keysitex).Text = (CDbl(Buttons(keysitey * 18 + keysitex).Text) + 0.5).ToString("n1")
+                If CDbl(Buttons(keysitey * 18 + keysitex).Text) < highest Then
+                    Buttons(keysitey * 18 + keysitex).Text = (CDbl(Buttons(keysitey * 18 + keysitex).Text) + stepsize).ToString("n1")
                     changedsite(keysitey * 18 + keysitex) = True
                     If CDbl(Buttons(keysitey * 18 + keysitex).Text) > max Then
                         max = CInt((Buttons(keysitey * 18 + keysitex).Text))
@@ -626,8 +650,8 @@ Public Class spark2form
             End Try
         ElseIf e.KeyCode = downkey Then
             Try
-                If CDbl(Buttons(keysitey * 18 + keysitex).Text) > -20 Then
-                    Buttons(keysitey * 18 + keysitex).Text = (CDbl(Buttons(keysitey * 18 + keysitex).Text) - 0.5).ToString("n1")
+                If CDbl(Buttons(keysitey * 18 + keysitex).Text) > lowest Then
+                    Buttons(keysitey * 18 + keysitex).Text = (CDbl(Buttons(keysitey * 18 + keysitex).Text) - stepsize).ToString("n1")
                     changedsite(keysitey * 18 + keysitex) = True
                     If CDbl(Buttons(keysitey * 18 + keysitex).Text) < min Then
                         min = CInt((Buttons(keysitey * 18 + keysitex).Text))
@@ -647,8 +671,8 @@ Public Class spark2form
                 If keysitex < 17 Then
                     ' Before leaving a cell, an out-of-range value is put back to the stored one.
                     ' The Catch does the same for text that is not a number.
-                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > 49) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < -20) Then
-                        Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > highest) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < lowest) Then
+                        Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     Buttons(keysitey * 18 + keysitex).BackColor = Color.FromArgb(255, 150, 150)
                     Buttons(keysitey * 18 + keysitex).ForeColor = Color.Black
@@ -662,13 +686,13 @@ Public Class spark2form
                 Buttons(keysitey * 18 + keysitex).Focus()
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch
-                Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
             End Try
         ElseIf e.KeyCode = Keys.Left Then ' left
             Try
                 If keysitex > 0 Then
-                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > 49) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < -20) Then
-                        Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > highest) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < lowest) Then
+                        Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     Buttons(keysitey * 18 + keysitex).BackColor = Color.FromArgb(255, 150, 150)
                     Buttons(keysitey * 18 + keysitex).ForeColor = Color.Black
@@ -682,15 +706,15 @@ Public Class spark2form
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch
-                Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
             End Try
         ElseIf e.KeyCode = Keys.Up Then
             Try
                 ' Navigation is bounded by minloadsite and maxloadsite, so the cursor never lands
                 ' on a row that was disabled.
                 If keysitey < maxloadsite Then
-                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > 49) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < -20) Then
-                        Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > highest) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < lowest) Then
+                        Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     Dim temp2 As Integer
                     temp2 = max - min
@@ -706,13 +730,13 @@ Public Class spark2form
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch
-                Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
             End Try
         ElseIf e.KeyCode = Keys.Down Then
             Try
                 If keysitey > minloadsite Then
-                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > 49) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < -20) Then
-                        Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                    If (CDbl(Buttons(keysitey * 18 + keysitex).Text) > highest) Or (CDbl(Buttons(keysitey * 18 + keysitex).Text) < lowest) Then
+                        Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     Buttons(keysitey * 18 + keysitex).BackColor = Color.FromArgb(255, 150, 150)
                     Buttons(keysitey * 18 + keysitex).ForeColor = Color.Black
@@ -727,7 +751,7 @@ Public Class spark2form
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch
-                Buttons(keysitey * 18 + keysitex).Text = ((page6(keysitey * 18 + keysitex) - 40) / 2).ToString
+                Buttons(keysitey * 18 + keysitex).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
             End Try
         End If
     End Sub
@@ -736,8 +760,8 @@ Public Class spark2form
         Try
             Dim i As Integer
             For i = 0 To 251
-                If (CDbl(Buttons(i).Text) > 49) Or (CDbl(Buttons(i).Text) < -20) Then
-                    Buttons(i).Text = ((page6(i) - 40) / 2).ToString
+                If (CDbl(Buttons(i).Text) > highest) Or (CDbl(Buttons(i).Text) < lowest) Then
+                    Buttons(i).Text = cellvalue(sparkpage(i)).ToString
                     Throw New ArgumentException("Exception")
                 End If
             Next i
@@ -745,8 +769,8 @@ Public Class spark2form
             For i = 0 To 251
                 ' The stored values must fit a byte before Burn is raised. -20 to 49 maps to 0 to
                 ' 138.
-                If (page6(i) > 255) Or (page6(i) < 0) Then
-                    Buttons(i).Text = ((page6(i) - 40) / 2).ToString
+                If (sparkpage(i) > 255) Or (sparkpage(i) < 0) Then
+                    Buttons(i).Text = cellvalue(sparkpage(i)).ToString
                     Throw New ArgumentException("Exception")
                 End If
             Next i
@@ -756,7 +780,7 @@ Public Class spark2form
             End If
             CheckColours()
         Catch ex As Exception
-            MessageBox.Show("Advance value must be -20 to 49 degrees", "Check value...", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(rangemessage, "Check value...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         Buttons(keysitey * 18 + keysitex).Focus()
     End Sub
@@ -765,7 +789,7 @@ Public Class spark2form
         Dim i As Integer
         For i = 0 To 251
             ' Inverse of senddataout: a stored 61 shows as (61 - 40) / 2 = 10.5.
-            Buttons(i).Text = ((page6(i) - 40) / 2).ToString("n1")
+            Buttons(i).Text = cellvalue(sparkpage(i)).ToString("n1")
         Next i
     End Sub
 
@@ -774,7 +798,7 @@ Public Class spark2form
         For i = 0 To 251
             ' Stored byte is twice the advance plus 40, so each step is half a degree: 10.5
             ' degrees becomes 61, -20 becomes 0 and 49 becomes 138.
-            page6(i) = (CDbl(Buttons(i).Text) * 2) + 40
+            sparkpage(i) = pagebyte(CDbl(Buttons(i).Text))
         Next i
     End Sub
 
@@ -880,7 +904,7 @@ Public Class spark2form
     End Sub
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If Not showing3dform Then
-            spark23dform = New spark23d
+            spark23dform = new3d()
             spark23dform.MdiParent = Me.MdiParent
             spark23dform.Show()
             showing3dform = True
@@ -890,14 +914,14 @@ Public Class spark2form
         Buttons(keysitey * 18 + keysitex).Focus()
     End Sub
 
-    Private Sub closed3dfuel2() Handles spark23dform.closedform
+    Protected Sub closed3dfuel2()
         showing3dform = False
     End Sub
 
     ''' <summary>
     ''' Keys pressed in the 3D view go through the same handler, so cells can be edited from there.
     ''' </summary>
-    Private Sub kp3dfuel2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles spark23dform.keypressed
+    Protected Sub kp3dfuel2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         catchkeys(sender, e)
     End Sub
 

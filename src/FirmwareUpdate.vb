@@ -1,0 +1,15 @@
+''' <summary>
+''' Firmware update: a plain window that only the author's retired menu entries open; it raises closedform
+''' when it closes.
+''' </summary>
+Public Class FirmwareUpdate
+    Public Event closedform()
+    Public Event upload()
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+End Class

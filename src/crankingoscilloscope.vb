@@ -1,0 +1,14 @@
+''' <summary>
+''' Cranking oscilloscope: a plain window that only the author's retired menu entries open; it raises closedform
+''' when it closes.
+''' </summary>
+Public Class crankingoscilloscope
+    Public Event closedform()
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+End Class

@@ -1,0 +1,126 @@
+Partial Class crankingrpm
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        RaiseEvent closedform()
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.TextBox1)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Size = New System.Drawing.Size(304, 52)
+        Me.GroupBox1.TabStop = False
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.TextBox2)
+        Me.GroupBox2.Controls.Add(Me.Label3)
+        Me.GroupBox2.Controls.Add(Me.TextBox3)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 64)
+        Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Live"
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Size = New System.Drawing.Size(200, 20)
+        Me.Label1.Text = "Cranking below (rpm)"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Size = New System.Drawing.Size(64, 20)
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(16, 23)
+        Me.Label2.Size = New System.Drawing.Size(200, 20)
+        Me.Label2.Text = "Cranking"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.ReadOnly = True
+        Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextBox2.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox2.Size = New System.Drawing.Size(64, 20)
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(16, 51)
+        Me.Label3.Size = New System.Drawing.Size(200, 20)
+        Me.Label3.Text = "Engine speed (rpm)"
+        '
+        'TextBox3
+        '
+        Me.TextBox3.ReadOnly = True
+        Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextBox3.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox3.Size = New System.Drawing.Size(64, 20)
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(8, 152)
+        Me.Button1.Size = New System.Drawing.Size(96, 23)
+        Me.Button1.Text = "Save settings"
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 200
+        '
+        'crankingrpm
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(320, 185)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.Button1)
+        Me.Text = "Cranking RPM"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,16 @@
+''' <summary>
+''' Dwell time: a plain window that only the author's retired menu entries open; it raises closedform
+''' when it closes.
+''' </summary>
+Public Class dwelltime
+    Public Event closedform()
+    Public Event Write()
+    Public Event Burn()
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+End Class

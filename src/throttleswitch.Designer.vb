@@ -1,0 +1,153 @@
+Partial Class throttleswitch
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        RaiseEvent closedform()
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox
+        Me.CheckBox4 = New System.Windows.Forms.CheckBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.Button2 = New System.Windows.Forms.Button
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.CheckBox1)
+        Me.GroupBox1.Controls.Add(Me.CheckBox2)
+        Me.GroupBox1.Controls.Add(Me.CheckBox3)
+        Me.GroupBox1.Controls.Add(Me.CheckBox4)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Size = New System.Drawing.Size(304, 136)
+        Me.GroupBox1.TabStop = False
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Controls.Add(Me.TextBox1)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.TextBox2)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 148)
+        Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Live"
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.Location = New System.Drawing.Point(16, 20)
+        Me.CheckBox1.Size = New System.Drawing.Size(272, 24)
+        Me.CheckBox1.Text = "Use the closed-throttle switch"
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.Location = New System.Drawing.Point(16, 48)
+        Me.CheckBox2.Size = New System.Drawing.Size(272, 24)
+        Me.CheckBox2.Text = "Closed-throttle switch reads inverted"
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.Location = New System.Drawing.Point(16, 76)
+        Me.CheckBox3.Size = New System.Drawing.Size(272, 24)
+        Me.CheckBox3.Text = "Use the full-throttle switch"
+        '
+        'CheckBox4
+        '
+        Me.CheckBox4.Location = New System.Drawing.Point(16, 104)
+        Me.CheckBox4.Size = New System.Drawing.Size(272, 24)
+        Me.CheckBox4.Text = "Full-throttle switch reads inverted"
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Size = New System.Drawing.Size(200, 20)
+        Me.Label1.Text = "Closed throttle"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.ReadOnly = True
+        Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Size = New System.Drawing.Size(64, 20)
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Size = New System.Drawing.Size(200, 20)
+        Me.Label2.Text = "Full throttle"
+        '
+        'TextBox2
+        '
+        Me.TextBox2.ReadOnly = True
+        Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextBox2.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox2.Size = New System.Drawing.Size(64, 20)
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(8, 236)
+        Me.Button1.Size = New System.Drawing.Size(96, 23)
+        Me.Button1.Text = "Send to ECU"
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(112, 236)
+        Me.Button2.Size = New System.Drawing.Size(96, 23)
+        Me.Button2.Text = "Save settings"
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 200
+        '
+        'throttleswitch
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(320, 269)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button2)
+        Me.Text = "Throttle switches"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
