@@ -775,8 +775,6 @@ Partial Public Class Form1
             loggingform = New logging()
             loggingform.MdiParent = Me
             loggingform.Show()
-            ' loggingformopened is set here but not cleared in closedlog, so it stays True after
-            ' the window closes. Only showinglog tracks whether the window is open.
             loggingformopened = True
             showinglog = True
         Else
@@ -785,6 +783,7 @@ Partial Public Class Form1
     End Sub
     Private Sub closedlog() Handles loggingform.closedform
         showinglog = False
+        loggingformopened = False
     End Sub
 
 

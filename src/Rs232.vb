@@ -4,7 +4,8 @@ Namespace Comms
     ''' <summary>
     ''' The serial line to the ECU. Constructing it opens nothing: the serial worker opens port
     ''' "COM" &amp; number when it connects. Read waits until all the bytes asked for came, and
-    ''' throws a TimeoutException when the ECU stays silent for longer than a second.
+    ''' throws a TimeoutException when the ECU stays silent for longer than a second or the line
+    ''' has gone.
     ''' </summary>
     Public Class Rs232
         Private port As SerialPort
@@ -24,7 +25,10 @@ Namespace Comms
             Dim data(count - 1) As Byte
             Dim got As Integer = 0
             While got < count
-                got += port.Read(data, got, count - got)
+                Dim n As Integer = port.Read(data, got, count - got)
+                ' Nothing read means the line has gone, as when the ECU is unplugged.
+                If n = 0 Then Throw New TimeoutException()
+                got += n
             End While
             Return data
         End Function

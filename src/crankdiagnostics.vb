@@ -30,6 +30,7 @@ Partial Public Class crankdiagnostics
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        gotcranksensor = False
         RaiseEvent read()
         Dim x As Integer = 0
 
@@ -72,9 +73,9 @@ Partial Public Class crankdiagnostics
 
             If Me.SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                 Dim filepath As String = SaveFileDialog1.FileName
-                logout = New System.IO.StreamWriter(filepath)
-                logout.Write(TextBox1.Text)
-                logout.Close()
+                Dim export As New System.IO.StreamWriter(filepath)
+                export.Write(TextBox1.Text)
+                export.Close()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)

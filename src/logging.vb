@@ -1022,17 +1022,9 @@ Private logoptions(24) As Integer
                     ' screenshot captures both.
                     Dim oBitmap As Bitmap = New Bitmap(Panel6.DisplayRectangle.Width, Panel6.DisplayRectangle.Height)
                     Dim oGrp As Graphics = Graphics.FromImage(oBitmap)
-                    Dim oHDC As IntPtr = oGrp.GetHdc
-
-                    ' The flag value &H36 combines PRF_NONCLIENT, PRF_CLIENT, PRF_CHILDREN and
-                    ' PRF_OWNED from the enum above (2 + 4 + 16 + 32 = 54). This asks the panel
-                    ' and its children to paint into the bitmap's device context.
-                    SendMessage(Panel6.Handle, _
-                               CInt(&H317), _
-                               oHDC, _
-                               &H36)
-                    ' The HDC must be released before the Graphics or its bitmap is used again.
-                    oGrp.ReleaseHdc(oHDC)
+                    ' The panel and its children paint themselves into the bitmap; user32's
+                    ' WM_PRINT, which did this before, is not there under Mono.
+                    Panel6.DrawToBitmap(oBitmap, New Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
 
                     oBitmap.Save(sFile)
                     oGrp.Dispose()

@@ -189,7 +189,7 @@ Public Class readsd
                         time_int = time_int + (PTime - PF)
                     End If
                     PF = PTime
-                    s = time_int.ToString("n2")
+                    s = time_int.ToString("0.00")
                     s2 = s2 & "," & s
                     'rpm
                     s = CStr(sdblock(13 + (i * 25)) * 50)

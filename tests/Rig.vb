@@ -32,8 +32,6 @@ Public Class Rig
         stoplogging = False
         calchanged = False
         celsius = True
-        socat = Process.Start("socat", "pty,link=COM1,raw,echo=0 pty,link=ECU,raw,echo=0")
-        Until(Function() File.Exists("COM1") And File.Exists("ECU"), 5)
         If connect Then StartEcu()
         watch.Interval = 50
         watch.Start()
@@ -43,6 +41,10 @@ Public Class Rig
     End Sub
 
     Public Sub StartEcu()
+        File.Delete("COM1")
+        File.Delete("ECU")
+        socat = Process.Start("socat", "pty,link=COM1,raw,echo=0 pty,link=ECU,raw,echo=0")
+        Until(Function() File.Exists("COM1") And File.Exists("ECU"), 5)
         ecu = New ECU.EcuUnit("ECU", store)
         ecuthread = New Thread(AddressOf ecu.Run)
         ecuthread.IsBackground = True
@@ -50,11 +52,14 @@ Public Class Rig
     End Sub
 
     ''' <summary>
-    ''' Closes the stand-in, as when the ECU is switched off.
+    ''' Closes the stand-in and the line, as when the ECU is switched off.
     ''' </summary>
     Public Sub StopEcu()
         ecu.Close()
         ecuthread.Join(2000)
+        Process.Start("kill", socat.Id.ToString).WaitForExit()
+        socat.WaitForExit()
+        ecu = Nothing
     End Sub
 
     ''' <summary>
@@ -63,7 +68,7 @@ Public Class Rig
     Public Sub Until(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 10)
         Dim ends As DateTime = DateTime.Now.AddSeconds(seconds)
         While Not condition()
-            If DateTime.Now > ends Then Throw New TimeoutException("Still waiting after " & seconds & " s")
+            If DateTime.Now > ends Then Throw New TimeoutException("Still waiting after " & seconds & " s; control " & main.control & ", " & main.StatusBarPanel1.Text)
             Application.DoEvents()
             Thread.Sleep(20)
         End While
@@ -111,6 +116,13 @@ Public Class Rig
     End Function
 
     ''' <summary>
+    ''' Clicks a toolbar button.
+    ''' </summary>
+    Public Sub Press(ByVal button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
+    ''' <summary>
     ''' Waits until the serial worker has served its request and reads the live values again.
     ''' </summary>
     Public Sub Served()
@@ -124,7 +136,9 @@ Public Class Rig
             Dim kind As Type = f.GetType()
             If kind.Name = "MessageBoxForm" And f.Visible Then
                 Said.Add(CStr(kind.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                kind.GetMethod(CStr(answers.Dequeue()) & "Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+                Dim button As MethodInfo = kind.GetMethod(CStr(answers.Peek()) & "Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If button Is Nothing Then button = kind.GetMethod("OkClick", BindingFlags.NonPublic Or BindingFlags.Instance) Else answers.Dequeue()
+                button.Invoke(f, New Object() {Nothing, EventArgs.Empty})
                 Exit Sub
             ElseIf kind.Name = "DialogForm" And f.Visible Then
                 Dim dialog As Object = kind.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
@@ -141,10 +155,8 @@ Public Class Rig
         main.changedcalib = 0
         main.Close()
         main.Dispose()
+        CType(GetType(Form1).GetField("t", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Thread).Join(5000)
         If ecu IsNot Nothing Then StopEcu()
-        Wait(1.2)
-        If Not socat.HasExited Then socat.Kill()
-        socat.WaitForExit()
         File.Delete(store)
     End Sub
 End Class

@@ -66,12 +66,15 @@ Public Class EcuUnit
     Public Sub Run()
         port.Open()
         engine.Start()
-        Try
-            Do
+        While port.IsOpen
+            Try
                 Serve(port.ReadByte())
-            Loop
-        Catch
-        End Try
+            Catch ex As TimeoutException
+                Thread.Sleep(10)
+            Catch
+                Exit While
+            End Try
+        End While
         engine.Halt()
     End Sub
 
@@ -142,7 +145,9 @@ Public Class EcuUnit
         Dim data(count - 1) As Byte
         Dim got As Integer = 0
         While got < count
-            got += port.Read(data, got, count - got)
+            Dim n As Integer = port.Read(data, got, count - got)
+            If n = 0 Then Throw New TimeoutException()
+            got += n
         End While
         Return data
     End Function
