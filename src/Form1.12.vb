@@ -49,8 +49,8 @@ Partial Public Class Form1
                     memcardbusy = False
                     Interlocked.CompareExchange(control, 200, served)
                 ElseIf served = 207 Then
-                    ' "E" erases the card; one byte answers when it is empty.
-                    m_CommPort.Write(ToByte("E"))
+                    ' "Z" erases the card; one byte answers when it is empty.
+                    m_CommPort.Write(ToByte("Z"))
                     m_CommPort.Read(1)
                     Interlocked.CompareExchange(control, 200, served)
                 ElseIf served < 90 And served Mod 10 = 3 Then

@@ -22,7 +22,7 @@ End Module
 ''' "c" takes a cell number and its value, "b" burns it (answer: 1); "Q" sends a length byte and
 ''' the identity; "L" the lock state; "P" takes six password digits (answer: 1 right, 0 wrong); "S"
 ''' the SD card state; "R" the 32 live bytes; "M" takes a three-byte card address and sends that
-''' 512-byte block; "E" erases the card (answer: 1). Burned pages 0 - 8 are kept in a file, and a
+''' 512-byte block; "Z" erases the card (answer: 1). Burned pages 0 - 8 are kept in a file, and a
 ''' nonzero password in them locks the ECU when it starts: then it sends no pages or live values.
 ''' </summary>
 Public Class EcuUnit
@@ -131,7 +131,7 @@ Public Class EcuUnit
         ElseIf c = "M"c Then
             Dim address() As Byte = Take(3)
             Send(engine.card.Block((address(0) * 65536 + address(1) * 256 + address(2)) \ 2))
-        ElseIf c = "E"c Then
+        ElseIf c = "Z"c Then
             engine.card.Erase()
             Send(New Byte() {1})
         End If
