@@ -118,7 +118,7 @@ Public Class Engine
             rpm = 200 + 30 * Math.Sin(time * 20)
             tps = 0
         Else
-            tps = Math.Max(0, 70 * Math.Sin(2 * Math.PI * (time - 2) / 20))
+            tps = Math.Min(70, Math.Max(0, 210 * Math.Sin(2 * Math.PI * (time - 2) / 20)))
             Dim idle As Double = 850
             If p3(83) = 1 Then idle = p3(84) * 50
             If rpm >= p3(53) * 50 Or rpm >= p5(52) * 50 Then cutfuel = True
@@ -131,7 +131,8 @@ Public Class Engine
             revs += rpm / 60 * dt
         End If
         cranking = rpm < p5(50) * 50
-        Dim deltaload As Double = Math.Max(0, tps - tpsbefore)
+        ' The change of throttle over a tenth of a second.
+        Dim deltaload As Double = Math.Max(0, (tps - tpsbefore) * 0.1 / dt)
         tpsbefore = tps
 
         ' Sensors as the ECU reads them.
