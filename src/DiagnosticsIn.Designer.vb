@@ -69,6 +69,7 @@ Partial Class DiagnosticsIn
         Me.GroupBox2.Controls.Add(Me.Label7)
         Me.GroupBox2.Controls.Add(Me.TextBox7)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(228, 178)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Inputs, lowest / highest"
@@ -76,6 +77,7 @@ Partial Class DiagnosticsIn
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 20)
         Me.Label1.Text = "Engine speed (rpm)"
         '
@@ -84,11 +86,13 @@ Partial Class DiagnosticsIn
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(132, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(88, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(8, 45)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 20)
         Me.Label2.Text = "Closed throttle (raw)"
         '
@@ -97,11 +101,13 @@ Partial Class DiagnosticsIn
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(132, 42)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(88, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(8, 67)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
         Me.Label3.Text = "Wide open throttle (raw)"
         '
@@ -110,11 +116,13 @@ Partial Class DiagnosticsIn
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(132, 64)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(88, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(8, 89)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(120, 20)
         Me.Label4.Text = "Throttle (%)"
         '
@@ -123,11 +131,13 @@ Partial Class DiagnosticsIn
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(132, 86)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(88, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(8, 111)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(120, 20)
         Me.Label5.Text = "Coolant"
         '
@@ -136,11 +146,13 @@ Partial Class DiagnosticsIn
         Me.TextBox5.ReadOnly = True
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(132, 108)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(88, 20)
         '
         'Label6
         '
         Me.Label6.Location = New System.Drawing.Point(8, 133)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(120, 20)
         Me.Label6.Text = "Air temperature"
         '
@@ -149,11 +161,13 @@ Partial Class DiagnosticsIn
         Me.TextBox6.ReadOnly = True
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(132, 130)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(88, 20)
         '
         'Label7
         '
         Me.Label7.Location = New System.Drawing.Point(8, 155)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(120, 20)
         Me.Label7.Text = "Battery (V)"
         '
@@ -162,6 +176,7 @@ Partial Class DiagnosticsIn
         Me.TextBox7.ReadOnly = True
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(132, 152)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(88, 20)
         '
         'Timer1
@@ -174,6 +189,7 @@ Partial Class DiagnosticsIn
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(244, 222)
         Me.Controls.Add(Me.GroupBox2)
+        Me.Name = "DiagnosticsIn"
         Me.Text = "Min / max inputs"
         Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)

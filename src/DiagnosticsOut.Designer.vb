@@ -57,6 +57,7 @@ Partial Class DiagnosticsOut
         Me.GroupBox2.Controls.Add(Me.Label5)
         Me.GroupBox2.Controls.Add(Me.TextBox5)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(228, 134)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Outputs, lowest / highest"
@@ -64,6 +65,7 @@ Partial Class DiagnosticsOut
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 20)
         Me.Label1.Text = "Pulsewidth 1 (ms)"
         '
@@ -72,11 +74,13 @@ Partial Class DiagnosticsOut
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(132, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(88, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(8, 45)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 20)
         Me.Label2.Text = "Pulsewidth 2 (ms)"
         '
@@ -85,11 +89,13 @@ Partial Class DiagnosticsOut
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(132, 42)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(88, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(8, 67)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
         Me.Label3.Text = "Duty 1 (%)"
         '
@@ -98,11 +104,13 @@ Partial Class DiagnosticsOut
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(132, 64)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(88, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(8, 89)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(120, 20)
         Me.Label4.Text = "Duty 2 (%)"
         '
@@ -111,11 +119,13 @@ Partial Class DiagnosticsOut
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(132, 86)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(88, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(8, 111)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(120, 20)
         Me.Label5.Text = "Advance (degrees)"
         '
@@ -124,6 +134,7 @@ Partial Class DiagnosticsOut
         Me.TextBox5.ReadOnly = True
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(132, 108)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(88, 20)
         '
         'Timer1
@@ -136,6 +147,7 @@ Partial Class DiagnosticsOut
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(244, 178)
         Me.Controls.Add(Me.GroupBox2)
+        Me.Name = "DiagnosticsOut"
         Me.Text = "Min / max outputs"
         Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -81,6 +81,7 @@ Partial Class Mapping
         Me.GroupBox2.Controls.Add(Me.Label9)
         Me.GroupBox2.Controls.Add(Me.TextBox9)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(228, 222)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Mapping"
@@ -88,6 +89,7 @@ Partial Class Mapping
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 20)
         Me.Label1.Text = "Engine speed (rpm)"
         '
@@ -96,11 +98,13 @@ Partial Class Mapping
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(132, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(88, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(8, 45)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 20)
         Me.Label2.Text = "Throttle (%)"
         '
@@ -109,11 +113,13 @@ Partial Class Mapping
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(132, 42)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(88, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(8, 67)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
         Me.Label3.Text = "Map cell (rpm, load)"
         '
@@ -122,11 +128,13 @@ Partial Class Mapping
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(132, 64)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(88, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(8, 89)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(120, 20)
         Me.Label4.Text = "Pulsewidth (ms)"
         '
@@ -135,11 +143,13 @@ Partial Class Mapping
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(132, 86)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(88, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(8, 111)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(120, 20)
         Me.Label5.Text = "Advance (degrees)"
         '
@@ -148,11 +158,13 @@ Partial Class Mapping
         Me.TextBox5.ReadOnly = True
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(132, 108)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(88, 20)
         '
         'Label6
         '
         Me.Label6.Location = New System.Drawing.Point(8, 133)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(120, 20)
         Me.Label6.Text = "AFR / target"
         '
@@ -161,11 +173,13 @@ Partial Class Mapping
         Me.TextBox6.ReadOnly = True
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(132, 130)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(88, 20)
         '
         'Label7
         '
         Me.Label7.Location = New System.Drawing.Point(8, 155)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(120, 20)
         Me.Label7.Text = "Coolant"
         '
@@ -174,11 +188,13 @@ Partial Class Mapping
         Me.TextBox7.ReadOnly = True
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(132, 152)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(88, 20)
         '
         'Label8
         '
         Me.Label8.Location = New System.Drawing.Point(8, 177)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(120, 20)
         Me.Label8.Text = "Air temperature"
         '
@@ -187,11 +203,13 @@ Partial Class Mapping
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(132, 174)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(88, 20)
         '
         'Label9
         '
         Me.Label9.Location = New System.Drawing.Point(8, 199)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(120, 20)
         Me.Label9.Text = "Secondary maps"
         '
@@ -200,6 +218,7 @@ Partial Class Mapping
         Me.TextBox9.ReadOnly = True
         Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox9.Location = New System.Drawing.Point(132, 196)
+        Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.Size = New System.Drawing.Size(88, 20)
         '
         'Timer1
@@ -212,6 +231,7 @@ Partial Class Mapping
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(244, 266)
         Me.Controls.Add(Me.GroupBox2)
+        Me.Name = "Mapping"
         Me.Text = "Mapping essentials"
         Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -135,6 +135,7 @@ Partial Class StatusBits
         Me.GroupBox2.Controls.Add(Me.Label18)
         Me.GroupBox2.Controls.Add(Me.TextBox18)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(228, 420)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Status"
@@ -142,6 +143,7 @@ Partial Class StatusBits
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 20)
         Me.Label1.Text = "Cranking"
         '
@@ -150,11 +152,13 @@ Partial Class StatusBits
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(132, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(88, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(8, 45)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 20)
         Me.Label2.Text = "Startup enrichment"
         '
@@ -163,11 +167,13 @@ Partial Class StatusBits
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(132, 42)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(88, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(8, 67)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
         Me.Label3.Text = "Accelerating"
         '
@@ -176,11 +182,13 @@ Partial Class StatusBits
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(132, 64)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(88, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(8, 89)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(120, 20)
         Me.Label4.Text = "Closed-loop idle"
         '
@@ -189,11 +197,13 @@ Partial Class StatusBits
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(132, 86)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(88, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(8, 111)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(120, 20)
         Me.Label5.Text = "Fan"
         '
@@ -202,11 +212,13 @@ Partial Class StatusBits
         Me.TextBox5.ReadOnly = True
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(132, 108)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(88, 20)
         '
         'Label6
         '
         Me.Label6.Location = New System.Drawing.Point(8, 133)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(120, 20)
         Me.Label6.Text = "Shift light"
         '
@@ -215,11 +227,13 @@ Partial Class StatusBits
         Me.TextBox6.ReadOnly = True
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(132, 130)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(88, 20)
         '
         'Label7
         '
         Me.Label7.Location = New System.Drawing.Point(8, 155)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(120, 20)
         Me.Label7.Text = "Secondary maps"
         '
@@ -228,11 +242,13 @@ Partial Class StatusBits
         Me.TextBox7.ReadOnly = True
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(132, 152)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(88, 20)
         '
         'Label8
         '
         Me.Label8.Location = New System.Drawing.Point(8, 177)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(120, 20)
         Me.Label8.Text = "Map mode"
         '
@@ -241,11 +257,13 @@ Partial Class StatusBits
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(132, 174)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(88, 20)
         '
         'Label9
         '
         Me.Label9.Location = New System.Drawing.Point(8, 199)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(120, 20)
         Me.Label9.Text = "Staged injection"
         '
@@ -254,11 +272,13 @@ Partial Class StatusBits
         Me.TextBox9.ReadOnly = True
         Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox9.Location = New System.Drawing.Point(132, 196)
+        Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.Size = New System.Drawing.Size(88, 20)
         '
         'Label10
         '
         Me.Label10.Location = New System.Drawing.Point(8, 221)
+        Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(120, 20)
         Me.Label10.Text = "Closed throttle"
         '
@@ -267,11 +287,13 @@ Partial Class StatusBits
         Me.TextBox10.ReadOnly = True
         Me.TextBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox10.Location = New System.Drawing.Point(132, 218)
+        Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.Size = New System.Drawing.Size(88, 20)
         '
         'Label11
         '
         Me.Label11.Location = New System.Drawing.Point(8, 243)
+        Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(120, 20)
         Me.Label11.Text = "Full throttle"
         '
@@ -280,11 +302,13 @@ Partial Class StatusBits
         Me.TextBox11.ReadOnly = True
         Me.TextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox11.Location = New System.Drawing.Point(132, 240)
+        Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(88, 20)
         '
         'Label12
         '
         Me.Label12.Location = New System.Drawing.Point(8, 265)
+        Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(120, 20)
         Me.Label12.Text = "Air conditioning"
         '
@@ -293,11 +317,13 @@ Partial Class StatusBits
         Me.TextBox12.ReadOnly = True
         Me.TextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox12.Location = New System.Drawing.Point(132, 262)
+        Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(88, 20)
         '
         'Label13
         '
         Me.Label13.Location = New System.Drawing.Point(8, 287)
+        Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(120, 20)
         Me.Label13.Text = "Altitude correction"
         '
@@ -306,11 +332,13 @@ Partial Class StatusBits
         Me.TextBox13.ReadOnly = True
         Me.TextBox13.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox13.Location = New System.Drawing.Point(132, 284)
+        Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(88, 20)
         '
         'Label14
         '
         Me.Label14.Location = New System.Drawing.Point(8, 309)
+        Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(120, 20)
         Me.Label14.Text = "Sensor A signal"
         '
@@ -319,11 +347,13 @@ Partial Class StatusBits
         Me.TextBox14.ReadOnly = True
         Me.TextBox14.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox14.Location = New System.Drawing.Point(132, 306)
+        Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.Size = New System.Drawing.Size(88, 20)
         '
         'Label15
         '
         Me.Label15.Location = New System.Drawing.Point(8, 331)
+        Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(120, 20)
         Me.Label15.Text = "Sensor B signal"
         '
@@ -332,11 +362,13 @@ Partial Class StatusBits
         Me.TextBox15.ReadOnly = True
         Me.TextBox15.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox15.Location = New System.Drawing.Point(132, 328)
+        Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(88, 20)
         '
         'Label16
         '
         Me.Label16.Location = New System.Drawing.Point(8, 353)
+        Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(120, 20)
         Me.Label16.Text = "SD card found"
         '
@@ -345,11 +377,13 @@ Partial Class StatusBits
         Me.TextBox16.ReadOnly = True
         Me.TextBox16.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox16.Location = New System.Drawing.Point(132, 350)
+        Me.TextBox16.Name = "TextBox16"
         Me.TextBox16.Size = New System.Drawing.Size(88, 20)
         '
         'Label17
         '
         Me.Label17.Location = New System.Drawing.Point(8, 375)
+        Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(120, 20)
         Me.Label17.Text = "SD logging"
         '
@@ -358,11 +392,13 @@ Partial Class StatusBits
         Me.TextBox17.ReadOnly = True
         Me.TextBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox17.Location = New System.Drawing.Point(132, 372)
+        Me.TextBox17.Name = "TextBox17"
         Me.TextBox17.Size = New System.Drawing.Size(88, 20)
         '
         'Label18
         '
         Me.Label18.Location = New System.Drawing.Point(8, 397)
+        Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(120, 20)
         Me.Label18.Text = "Air cooled"
         '
@@ -371,6 +407,7 @@ Partial Class StatusBits
         Me.TextBox18.ReadOnly = True
         Me.TextBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox18.Location = New System.Drawing.Point(132, 394)
+        Me.TextBox18.Name = "TextBox18"
         Me.TextBox18.Size = New System.Drawing.Size(88, 20)
         '
         'Timer1
@@ -383,6 +420,7 @@ Partial Class StatusBits
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(244, 464)
         Me.Controls.Add(Me.GroupBox2)
+        Me.Name = "StatusBits"
         Me.Text = "ECU status"
         Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)

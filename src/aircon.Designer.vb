@@ -54,6 +54,7 @@ Partial Class aircon
         Me.GroupBox1.Controls.Add(Me.Label3)
         Me.GroupBox1.Controls.Add(Me.TextBox3)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 108)
         Me.GroupBox1.TabStop = False
         '
@@ -62,6 +63,7 @@ Partial Class aircon
         Me.GroupBox2.Controls.Add(Me.Label4)
         Me.GroupBox2.Controls.Add(Me.TextBox4)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 120)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 52)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -69,6 +71,7 @@ Partial Class aircon
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Idle lift when on (%)"
         '
@@ -76,11 +79,13 @@ Partial Class aircon
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Compressor cut above (rpm)"
         '
@@ -88,11 +93,13 @@ Partial Class aircon
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 79)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(200, 20)
         Me.Label3.Text = "Compressor cut above throttle (%)"
         '
@@ -100,11 +107,13 @@ Partial Class aircon
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 76)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(16, 23)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(200, 20)
         Me.Label4.Text = "Air conditioning"
         '
@@ -113,11 +122,13 @@ Partial Class aircon
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 180)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -133,6 +144,7 @@ Partial Class aircon
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "aircon"
         Me.Text = "Air conditioning"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

@@ -84,6 +84,7 @@ Partial Class airtemp
         Me.GroupBox1.Controls.Add(Me.TextBox5)
         Me.GroupBox1.Controls.Add(Me.TextBox6)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(454, 82)
         Me.GroupBox1.TabStop = False
         '
@@ -94,6 +95,7 @@ Partial Class airtemp
         Me.GroupBox2.Controls.Add(Me.Label10)
         Me.GroupBox2.Controls.Add(Me.TextBox8)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 94)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(454, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -101,6 +103,7 @@ Partial Class airtemp
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(90, 20)
         Me.Label1.Text = "Air (°C)"
         '
@@ -108,6 +111,7 @@ Partial Class airtemp
         '
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label2.Location = New System.Drawing.Point(110, 23)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(52, 20)
         Me.Label2.Text = "-20"
         '
@@ -115,6 +119,7 @@ Partial Class airtemp
         '
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label3.Location = New System.Drawing.Point(166, 23)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(52, 20)
         Me.Label3.Text = "0"
         '
@@ -122,6 +127,7 @@ Partial Class airtemp
         '
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label4.Location = New System.Drawing.Point(222, 23)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(52, 20)
         Me.Label4.Text = "20"
         '
@@ -129,6 +135,7 @@ Partial Class airtemp
         '
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label5.Location = New System.Drawing.Point(278, 23)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(52, 20)
         Me.Label5.Text = "40"
         '
@@ -136,6 +143,7 @@ Partial Class airtemp
         '
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label6.Location = New System.Drawing.Point(334, 23)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(52, 20)
         Me.Label6.Text = "60"
         '
@@ -143,12 +151,14 @@ Partial Class airtemp
         '
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label7.Location = New System.Drawing.Point(390, 23)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(52, 20)
         Me.Label7.Text = "80"
         '
         'Label8
         '
         Me.Label8.Location = New System.Drawing.Point(16, 49)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(90, 20)
         Me.Label8.Text = "Fuel (%)"
         '
@@ -156,41 +166,48 @@ Partial Class airtemp
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(110, 46)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox2
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(166, 46)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox3
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(222, 46)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox4
         '
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(278, 46)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox5
         '
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(334, 46)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox6
         '
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(390, 46)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(52, 20)
         '
         'Label9
         '
         Me.Label9.Location = New System.Drawing.Point(16, 23)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(200, 20)
         Me.Label9.Text = "Air temperature"
         '
@@ -199,11 +216,13 @@ Partial Class airtemp
         Me.TextBox7.ReadOnly = True
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(64, 20)
         '
         'Label10
         '
         Me.Label10.Location = New System.Drawing.Point(16, 51)
+        Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(200, 20)
         Me.Label10.Text = "Air correction (%)"
         '
@@ -212,17 +231,20 @@ Partial Class airtemp
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 182)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Send to ECU"
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(112, 182)
+        Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(96, 23)
         Me.Button2.Text = "Save settings"
         '
@@ -239,6 +261,7 @@ Partial Class airtemp
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
+        Me.Name = "airtemp"
         Me.Text = "Air temperature correction"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

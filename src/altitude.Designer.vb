@@ -45,6 +45,7 @@ Partial Class altitude
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.TextBox1)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox1.TabStop = False
         '
@@ -53,6 +54,7 @@ Partial Class altitude
         Me.GroupBox2.Controls.Add(Me.Label2)
         Me.GroupBox2.Controls.Add(Me.TextBox2)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 92)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 52)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -60,12 +62,14 @@ Partial Class altitude
         'CheckBox1
         '
         Me.CheckBox1.Location = New System.Drawing.Point(16, 20)
+        Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Size = New System.Drawing.Size(272, 24)
         Me.CheckBox1.Text = "Altitude compensation on"
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 51)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Fuel taken away (%)"
         '
@@ -73,11 +77,13 @@ Partial Class altitude
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 23)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Altitude correction"
         '
@@ -86,11 +92,13 @@ Partial Class altitude
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 152)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -106,6 +114,7 @@ Partial Class altitude
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "altitude"
         Me.Text = "Altitude correction"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

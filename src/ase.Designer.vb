@@ -86,6 +86,7 @@ Partial Class ase
         Me.GroupBox1.Controls.Add(Me.TextBox6)
         Me.GroupBox1.Controls.Add(Me.TextBox7)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(454, 110)
         Me.GroupBox1.TabStop = False
         '
@@ -94,6 +95,7 @@ Partial Class ase
         Me.GroupBox2.Controls.Add(Me.Label10)
         Me.GroupBox2.Controls.Add(Me.TextBox8)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 122)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(454, 52)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -101,6 +103,7 @@ Partial Class ase
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Enrichment lasts (s)"
         '
@@ -108,11 +111,13 @@ Partial Class ase
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(90, 20)
         Me.Label2.Text = "Coolant (°C)"
         '
@@ -120,6 +125,7 @@ Partial Class ase
         '
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label3.Location = New System.Drawing.Point(110, 51)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(52, 20)
         Me.Label3.Text = "-20"
         '
@@ -127,6 +133,7 @@ Partial Class ase
         '
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label4.Location = New System.Drawing.Point(166, 51)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(52, 20)
         Me.Label4.Text = "0"
         '
@@ -134,6 +141,7 @@ Partial Class ase
         '
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label5.Location = New System.Drawing.Point(222, 51)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(52, 20)
         Me.Label5.Text = "20"
         '
@@ -141,6 +149,7 @@ Partial Class ase
         '
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label6.Location = New System.Drawing.Point(278, 51)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(52, 20)
         Me.Label6.Text = "40"
         '
@@ -148,6 +157,7 @@ Partial Class ase
         '
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label7.Location = New System.Drawing.Point(334, 51)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(52, 20)
         Me.Label7.Text = "60"
         '
@@ -155,12 +165,14 @@ Partial Class ase
         '
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label8.Location = New System.Drawing.Point(390, 51)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(52, 20)
         Me.Label8.Text = "80"
         '
         'Label9
         '
         Me.Label9.Location = New System.Drawing.Point(16, 77)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(90, 20)
         Me.Label9.Text = "Extra fuel (%)"
         '
@@ -168,41 +180,48 @@ Partial Class ase
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(110, 74)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox3
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(166, 74)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox4
         '
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(222, 74)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox5
         '
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(278, 74)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox6
         '
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(334, 74)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox7
         '
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(390, 74)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(52, 20)
         '
         'Label10
         '
         Me.Label10.Location = New System.Drawing.Point(16, 23)
+        Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(200, 20)
         Me.Label10.Text = "Startup enrichment"
         '
@@ -211,17 +230,20 @@ Partial Class ase
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 182)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Send to ECU"
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(112, 182)
+        Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(96, 23)
         Me.Button2.Text = "Save settings"
         '
@@ -238,6 +260,7 @@ Partial Class ase
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
+        Me.Name = "ase"
         Me.Text = "Startup enrichment"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

@@ -48,6 +48,7 @@ Partial Class crankingadvance
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.TextBox1)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 52)
         Me.GroupBox1.TabStop = False
         '
@@ -58,6 +59,7 @@ Partial Class crankingadvance
         Me.GroupBox2.Controls.Add(Me.Label3)
         Me.GroupBox2.Controls.Add(Me.TextBox3)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 64)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -65,6 +67,7 @@ Partial Class crankingadvance
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Advance while cranking (degrees)"
         '
@@ -72,11 +75,13 @@ Partial Class crankingadvance
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 23)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Cranking"
         '
@@ -85,11 +90,13 @@ Partial Class crankingadvance
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 51)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(200, 20)
         Me.Label3.Text = "Advance (degrees)"
         '
@@ -98,17 +105,20 @@ Partial Class crankingadvance
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 152)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Send to ECU"
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(112, 152)
+        Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(96, 23)
         Me.Button2.Text = "Save settings"
         '
@@ -125,6 +135,7 @@ Partial Class crankingadvance
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
+        Me.Name = "crankingadvance"
         Me.Text = "Cranking ignition advance"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

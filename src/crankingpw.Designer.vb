@@ -76,12 +76,14 @@ Partial Class crankingpw
         Me.GroupBox1.Controls.Add(Me.TextBox6)
         Me.GroupBox1.Controls.Add(Me.TextBox7)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(454, 110)
         Me.GroupBox1.TabStop = False
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Flood clear above throttle (%)"
         '
@@ -89,11 +91,13 @@ Partial Class crankingpw
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(90, 20)
         Me.Label2.Text = "Coolant (°C)"
         '
@@ -101,6 +105,7 @@ Partial Class crankingpw
         '
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label3.Location = New System.Drawing.Point(110, 51)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(52, 20)
         Me.Label3.Text = "-20"
         '
@@ -108,6 +113,7 @@ Partial Class crankingpw
         '
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label4.Location = New System.Drawing.Point(166, 51)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(52, 20)
         Me.Label4.Text = "0"
         '
@@ -115,6 +121,7 @@ Partial Class crankingpw
         '
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label5.Location = New System.Drawing.Point(222, 51)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(52, 20)
         Me.Label5.Text = "20"
         '
@@ -122,6 +129,7 @@ Partial Class crankingpw
         '
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label6.Location = New System.Drawing.Point(278, 51)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(52, 20)
         Me.Label6.Text = "40"
         '
@@ -129,6 +137,7 @@ Partial Class crankingpw
         '
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label7.Location = New System.Drawing.Point(334, 51)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(52, 20)
         Me.Label7.Text = "60"
         '
@@ -136,12 +145,14 @@ Partial Class crankingpw
         '
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label8.Location = New System.Drawing.Point(390, 51)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(52, 20)
         Me.Label8.Text = "80"
         '
         'Label9
         '
         Me.Label9.Location = New System.Drawing.Point(16, 77)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(90, 20)
         Me.Label9.Text = "Pulsewidth (ms)"
         '
@@ -149,47 +160,55 @@ Partial Class crankingpw
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(110, 74)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox3
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(166, 74)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox4
         '
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(222, 74)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox5
         '
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(278, 74)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox6
         '
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(334, 74)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox7
         '
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(390, 74)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(52, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 122)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Send to ECU"
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(112, 122)
+        Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(96, 23)
         Me.Button2.Text = "Save settings"
         '
@@ -200,6 +219,7 @@ Partial Class crankingpw
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
+        Me.Name = "crankingpw"
         Me.Text = "Cranking pulsewidth and flood clear"
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)

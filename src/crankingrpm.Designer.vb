@@ -46,6 +46,7 @@ Partial Class crankingrpm
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.TextBox1)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 52)
         Me.GroupBox1.TabStop = False
         '
@@ -56,6 +57,7 @@ Partial Class crankingrpm
         Me.GroupBox2.Controls.Add(Me.Label3)
         Me.GroupBox2.Controls.Add(Me.TextBox3)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 64)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -63,6 +65,7 @@ Partial Class crankingrpm
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Cranking below (rpm)"
         '
@@ -70,11 +73,13 @@ Partial Class crankingrpm
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 23)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Cranking"
         '
@@ -83,11 +88,13 @@ Partial Class crankingrpm
         Me.TextBox2.ReadOnly = True
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 51)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(200, 20)
         Me.Label3.Text = "Engine speed (rpm)"
         '
@@ -96,11 +103,13 @@ Partial Class crankingrpm
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 152)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -116,6 +125,7 @@ Partial Class crankingrpm
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "crankingrpm"
         Me.Text = "Cranking RPM"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

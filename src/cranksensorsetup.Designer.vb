@@ -64,6 +64,7 @@ Partial Class cranksensorsetup
         Me.GroupBox1.Controls.Add(Me.Label4)
         Me.GroupBox1.Controls.Add(Me.TextBox3)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 136)
         Me.GroupBox1.TabStop = False
         '
@@ -74,6 +75,7 @@ Partial Class cranksensorsetup
         Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Controls.Add(Me.TextBox5)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 148)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -81,6 +83,7 @@ Partial Class cranksensorsetup
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Teeth on the crank wheel"
         '
@@ -88,11 +91,13 @@ Partial Class cranksensorsetup
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Reference (TDC) tooth"
         '
@@ -100,11 +105,13 @@ Partial Class cranksensorsetup
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 79)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
         Me.Label3.Text = "Reference from"
         '
@@ -113,11 +120,13 @@ Partial Class cranksensorsetup
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.Items.AddRange(New Object() {"Sensor A", "Sensor B"})
         Me.ComboBox1.Location = New System.Drawing.Point(136, 76)
+        Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(152, 21)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(16, 107)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(200, 20)
         Me.Label4.Text = "Static timing offset (degrees)"
         '
@@ -125,11 +134,13 @@ Partial Class cranksensorsetup
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 104)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(16, 23)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(200, 20)
         Me.Label5.Text = "Sensor A signal"
         '
@@ -138,11 +149,13 @@ Partial Class cranksensorsetup
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(64, 20)
         '
         'Label6
         '
         Me.Label6.Location = New System.Drawing.Point(16, 51)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(200, 20)
         Me.Label6.Text = "Sensor B signal"
         '
@@ -151,11 +164,13 @@ Partial Class cranksensorsetup
         Me.TextBox5.ReadOnly = True
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 236)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -171,6 +186,7 @@ Partial Class cranksensorsetup
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "cranksensorsetup"
         Me.Text = "Static timing"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

@@ -60,6 +60,7 @@ Partial Class ctps
         Me.GroupBox1.Controls.Add(Me.TextBox2)
         Me.GroupBox1.Controls.Add(Me.Button2)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox1.TabStop = False
         '
@@ -70,6 +71,7 @@ Partial Class ctps
         Me.GroupBox2.Controls.Add(Me.Label4)
         Me.GroupBox2.Controls.Add(Me.TextBox4)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 92)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -77,6 +79,7 @@ Partial Class ctps
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Raw reading at closed throttle"
         '
@@ -84,17 +87,20 @@ Partial Class ctps
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(296, 19)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(72, 22)
         Me.Button1.Text = "Take live"
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 51)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Raw reading at wide-open throttle"
         '
@@ -102,17 +108,20 @@ Partial Class ctps
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Button2
         '
         Me.Button2.Location = New System.Drawing.Point(296, 47)
+        Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(72, 22)
         Me.Button2.Text = "Take live"
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 23)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(200, 20)
         Me.Label3.Text = "Throttle raw"
         '
@@ -121,11 +130,13 @@ Partial Class ctps
         Me.TextBox3.ReadOnly = True
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(16, 51)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(200, 20)
         Me.Label4.Text = "Throttle (%)"
         '
@@ -134,17 +145,20 @@ Partial Class ctps
         Me.TextBox4.ReadOnly = True
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(64, 20)
         '
         'Button3
         '
         Me.Button3.Location = New System.Drawing.Point(8, 180)
+        Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(96, 23)
         Me.Button3.Text = "Send to ECU"
         '
         'Button4
         '
         Me.Button4.Location = New System.Drawing.Point(112, 180)
+        Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(96, 23)
         Me.Button4.Text = "Save settings"
         '
@@ -161,6 +175,7 @@ Partial Class ctps
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button4)
+        Me.Name = "ctps"
         Me.Text = "Load sensor setup"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

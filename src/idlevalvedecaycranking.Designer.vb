@@ -32,12 +32,14 @@ Partial Class idlevalvedecaycranking
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.TextBox1)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 52)
         Me.GroupBox1.TabStop = False
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Return to running position over (s)"
         '
@@ -45,11 +47,13 @@ Partial Class idlevalvedecaycranking
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 64)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -59,6 +63,7 @@ Partial Class idlevalvedecaycranking
         Me.ClientSize = New System.Drawing.Size(320, 97)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "idlevalvedecaycranking"
         Me.Text = "Idle valve decay after cranking"
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -77,6 +77,7 @@ Partial Class oxyfeedback
         Me.GroupBox1.Controls.Add(Me.Label5)
         Me.GroupBox1.Controls.Add(Me.TextBox5)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(304, 192)
         Me.GroupBox1.TabStop = False
         '
@@ -89,6 +90,7 @@ Partial Class oxyfeedback
         Me.GroupBox2.Controls.Add(Me.Label8)
         Me.GroupBox2.Controls.Add(Me.TextBox8)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 204)
+        Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(304, 108)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
@@ -96,12 +98,14 @@ Partial Class oxyfeedback
         'CheckBox1
         '
         Me.CheckBox1.Location = New System.Drawing.Point(16, 20)
+        Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Size = New System.Drawing.Size(272, 24)
         Me.CheckBox1.Text = "Oxygen feedback on"
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 51)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(200, 20)
         Me.Label1.Text = "Works from (rpm)"
         '
@@ -109,11 +113,13 @@ Partial Class oxyfeedback
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(64, 20)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(16, 79)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(200, 20)
         Me.Label2.Text = "Works up to (rpm)"
         '
@@ -121,11 +127,13 @@ Partial Class oxyfeedback
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(224, 76)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(64, 20)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(16, 107)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(200, 20)
         Me.Label3.Text = "Works up to load (%)"
         '
@@ -133,11 +141,13 @@ Partial Class oxyfeedback
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(224, 104)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(64, 20)
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(16, 135)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(200, 20)
         Me.Label4.Text = "Largest correction (%)"
         '
@@ -145,11 +155,13 @@ Partial Class oxyfeedback
         '
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(224, 132)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(64, 20)
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(16, 163)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(200, 20)
         Me.Label5.Text = "Correction step (% per cycle)"
         '
@@ -157,11 +169,13 @@ Partial Class oxyfeedback
         '
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(224, 160)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(64, 20)
         '
         'Label6
         '
         Me.Label6.Location = New System.Drawing.Point(16, 23)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(200, 20)
         Me.Label6.Text = "Correction (%)"
         '
@@ -170,11 +184,13 @@ Partial Class oxyfeedback
         Me.TextBox6.ReadOnly = True
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(224, 20)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(64, 20)
         '
         'Label7
         '
         Me.Label7.Location = New System.Drawing.Point(16, 51)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(200, 20)
         Me.Label7.Text = "Target AFR"
         '
@@ -183,11 +199,13 @@ Partial Class oxyfeedback
         Me.TextBox7.ReadOnly = True
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(224, 48)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(64, 20)
         '
         'Label8
         '
         Me.Label8.Location = New System.Drawing.Point(16, 79)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(200, 20)
         Me.Label8.Text = "AFR"
         '
@@ -196,11 +214,13 @@ Partial Class oxyfeedback
         Me.TextBox8.ReadOnly = True
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(224, 76)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(64, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 320)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -216,6 +236,7 @@ Partial Class oxyfeedback
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "oxyfeedback"
         Me.Text = "Oxygen feedback"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

@@ -146,12 +146,14 @@ Partial Class speedsites
         Me.GroupBox1.Controls.Add(Me.TextBox17)
         Me.GroupBox1.Controls.Add(Me.TextBox18)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
+        Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(622, 140)
         Me.GroupBox1.TabStop = False
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(16, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(90, 20)
         Me.Label1.Text = "Site"
         '
@@ -159,6 +161,7 @@ Partial Class speedsites
         '
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label2.Location = New System.Drawing.Point(110, 23)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(52, 20)
         Me.Label2.Text = "1"
         '
@@ -166,6 +169,7 @@ Partial Class speedsites
         '
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label3.Location = New System.Drawing.Point(166, 23)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(52, 20)
         Me.Label3.Text = "2"
         '
@@ -173,6 +177,7 @@ Partial Class speedsites
         '
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label4.Location = New System.Drawing.Point(222, 23)
+        Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(52, 20)
         Me.Label4.Text = "3"
         '
@@ -180,6 +185,7 @@ Partial Class speedsites
         '
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label5.Location = New System.Drawing.Point(278, 23)
+        Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(52, 20)
         Me.Label5.Text = "4"
         '
@@ -187,6 +193,7 @@ Partial Class speedsites
         '
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label6.Location = New System.Drawing.Point(334, 23)
+        Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(52, 20)
         Me.Label6.Text = "5"
         '
@@ -194,6 +201,7 @@ Partial Class speedsites
         '
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label7.Location = New System.Drawing.Point(390, 23)
+        Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(52, 20)
         Me.Label7.Text = "6"
         '
@@ -201,6 +209,7 @@ Partial Class speedsites
         '
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label8.Location = New System.Drawing.Point(446, 23)
+        Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(52, 20)
         Me.Label8.Text = "7"
         '
@@ -208,6 +217,7 @@ Partial Class speedsites
         '
         Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label9.Location = New System.Drawing.Point(502, 23)
+        Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(52, 20)
         Me.Label9.Text = "8"
         '
@@ -215,12 +225,14 @@ Partial Class speedsites
         '
         Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label10.Location = New System.Drawing.Point(558, 23)
+        Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(52, 20)
         Me.Label10.Text = "9"
         '
         'Label11
         '
         Me.Label11.Location = New System.Drawing.Point(16, 49)
+        Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(90, 20)
         Me.Label11.Text = "RPM"
         '
@@ -228,59 +240,69 @@ Partial Class speedsites
         '
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(110, 46)
+        Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox2
         '
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(166, 46)
+        Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox3
         '
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox3.Location = New System.Drawing.Point(222, 46)
+        Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox4
         '
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(278, 46)
+        Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox5
         '
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(334, 46)
+        Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox6
         '
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(390, 46)
+        Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox7
         '
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(446, 46)
+        Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox8
         '
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox8.Location = New System.Drawing.Point(502, 46)
+        Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox9
         '
         Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox9.Location = New System.Drawing.Point(558, 46)
+        Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.Size = New System.Drawing.Size(52, 20)
         '
         'Label12
         '
         Me.Label12.Location = New System.Drawing.Point(16, 81)
+        Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(90, 20)
         Me.Label12.Text = "Site"
         '
@@ -288,6 +310,7 @@ Partial Class speedsites
         '
         Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label13.Location = New System.Drawing.Point(110, 81)
+        Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(52, 20)
         Me.Label13.Text = "10"
         '
@@ -295,6 +318,7 @@ Partial Class speedsites
         '
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label14.Location = New System.Drawing.Point(166, 81)
+        Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(52, 20)
         Me.Label14.Text = "11"
         '
@@ -302,6 +326,7 @@ Partial Class speedsites
         '
         Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label15.Location = New System.Drawing.Point(222, 81)
+        Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(52, 20)
         Me.Label15.Text = "12"
         '
@@ -309,6 +334,7 @@ Partial Class speedsites
         '
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label16.Location = New System.Drawing.Point(278, 81)
+        Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(52, 20)
         Me.Label16.Text = "13"
         '
@@ -316,6 +342,7 @@ Partial Class speedsites
         '
         Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label17.Location = New System.Drawing.Point(334, 81)
+        Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(52, 20)
         Me.Label17.Text = "14"
         '
@@ -323,6 +350,7 @@ Partial Class speedsites
         '
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label18.Location = New System.Drawing.Point(390, 81)
+        Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(52, 20)
         Me.Label18.Text = "15"
         '
@@ -330,6 +358,7 @@ Partial Class speedsites
         '
         Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label19.Location = New System.Drawing.Point(446, 81)
+        Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(52, 20)
         Me.Label19.Text = "16"
         '
@@ -337,6 +366,7 @@ Partial Class speedsites
         '
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label20.Location = New System.Drawing.Point(502, 81)
+        Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(52, 20)
         Me.Label20.Text = "17"
         '
@@ -344,12 +374,14 @@ Partial Class speedsites
         '
         Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label21.Location = New System.Drawing.Point(558, 81)
+        Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(52, 20)
         Me.Label21.Text = "18"
         '
         'Label22
         '
         Me.Label22.Location = New System.Drawing.Point(16, 107)
+        Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(90, 20)
         Me.Label22.Text = "RPM"
         '
@@ -357,59 +389,69 @@ Partial Class speedsites
         '
         Me.TextBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox10.Location = New System.Drawing.Point(110, 104)
+        Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox11
         '
         Me.TextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox11.Location = New System.Drawing.Point(166, 104)
+        Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox12
         '
         Me.TextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox12.Location = New System.Drawing.Point(222, 104)
+        Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox13
         '
         Me.TextBox13.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox13.Location = New System.Drawing.Point(278, 104)
+        Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox14
         '
         Me.TextBox14.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox14.Location = New System.Drawing.Point(334, 104)
+        Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox15
         '
         Me.TextBox15.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox15.Location = New System.Drawing.Point(390, 104)
+        Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox16
         '
         Me.TextBox16.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox16.Location = New System.Drawing.Point(446, 104)
+        Me.TextBox16.Name = "TextBox16"
         Me.TextBox16.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox17
         '
         Me.TextBox17.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox17.Location = New System.Drawing.Point(502, 104)
+        Me.TextBox17.Name = "TextBox17"
         Me.TextBox17.Size = New System.Drawing.Size(52, 20)
         '
         'TextBox18
         '
         Me.TextBox18.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox18.Location = New System.Drawing.Point(558, 104)
+        Me.TextBox18.Name = "TextBox18"
         Me.TextBox18.Size = New System.Drawing.Size(52, 20)
         '
         'Button1
         '
         Me.Button1.Location = New System.Drawing.Point(8, 152)
+        Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(96, 23)
         Me.Button1.Text = "Save settings"
         '
@@ -419,6 +461,7 @@ Partial Class speedsites
         Me.ClientSize = New System.Drawing.Size(638, 185)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Button1)
+        Me.Name = "speedsites"
         Me.Text = "Speed sites"
         Me.GroupBox1.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -149,7 +149,7 @@ Public Class Engine
         Dim airtemp As Double = 25 + 3 * Math.Sin(time / 30)
         Dim volts As Double = 14.1
         If cranking Then volts = 10.5
-        Dim switchinput As Boolean = (time Mod 60) >= 40
+        Dim switchinput As Boolean = (time Mod 20) >= 10
         Dim aircon As Boolean = (time Mod 40) >= 20 And (time Mod 40) < 30
 
         ' The map cell.
