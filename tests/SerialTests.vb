@@ -102,6 +102,11 @@ Public Class SerialTests
             rig.main.MenuItem51.PerformClick()
             rig.Until(Function() Not loggingstatus)
             Assert.True(IO.File.ReadAllLines(second).Length > 3)
+            rig.Press(rig.main.ToolBarButton4)
+            rig.Until(Function() rig.Window(Of logging)() IsNot Nothing)
+            rig.Answer(second)
+            rig.Window(Of logging)().Button8.PerformClick()
+            Assert.Equal("1", rig.Window(Of logging)().TextBox2.Text)
         End Using
         IO.File.Delete(first)
         IO.File.Delete(second)
