@@ -2,10 +2,6 @@
 ''' Gauges, the log viewer, preferences, About and the manual.
 ''' </summary>
 Public Class GaugeTests
-    Private Shared Function NewFile(ByVal extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
-    End Function
-
     Private Shared Function Picture(ByVal box As Control) As Bitmap
         Dim image As New Bitmap(box.Width, box.Height)
         box.DrawToBitmap(image, New Rectangle(0, 0, box.Width, box.Height))
@@ -53,8 +49,8 @@ Public Class GaugeTests
 
     <Fact>
     Public Sub LogViewerBrowsesALogAndSavesAPicture()
-        Dim log As String = NewFile(".csv")
-        Dim shot As String = NewFile(".bmp")
+        Dim log As String = Rig.NewFile(".csv")
+        Dim shot As String = Rig.NewFile(".bmp")
         Dim rows As New List(Of String)
         rows.Add("Log number,Time,RPM,Load,Engine temp,Air temp,Oxygen ADC,Voltage,Pulsewidth,Advance,Idle duty")
         For i As Integer = 0 To 400
@@ -106,8 +102,8 @@ Public Class GaugeTests
     ''' </summary>
     <Fact>
     Public Sub LogViewerButtonStartsAndStopsPcLogging()
-        Dim first As String = NewFile(".csv")
-        Dim second As String = NewFile(".csv")
+        Dim first As String = Rig.NewFile(".csv")
+        Dim second As String = Rig.NewFile(".csv")
         Using rig As New Rig(connect:=False)
             Dim viewer As logging = rig.Open(Of logging)(rig.main.MenuItem52)
             rig.Answer(first)

@@ -17,6 +17,17 @@ Public Class MapTests
     End Sub
 
     ''' <summary>
+    ''' Presses on the cell, drags one cell to the right and lets go: the editor's own mouse
+    ''' handlers select the two cells and open the adjust window.
+    ''' </summary>
+    Private Shared Sub DragRight(ByVal editor As Object, ByVal index As Integer)
+        Dim start As sites = Cell(CType(editor, Form), index)
+        editor.pressdown(start, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        editor.moveover(start, New MouseEventArgs(MouseButtons.Left, 0, 50, 5, 0))
+        editor.pressup(start, New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+    End Sub
+
+    ''' <summary>
     ''' On cell 20 (row 1, column 2) of page n: the ECU's value shown, a typed value and Enter,
     ''' PageUp, a value out of range, save, the 3D view following the cursor and the live marker.
     ''' </summary>
@@ -95,9 +106,7 @@ Public Class MapTests
             Dim page() As Byte = rig.ecu.pages(0)
             Dim first As Integer = page(20)
             Dim second As Integer = page(21)
-            editor.pressdown(Cell(editor, 20), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            editor.moveover(Cell(editor, 20), New MouseEventArgs(MouseButtons.Left, 0, 50, 5, 0))
-            editor.pressup(Cell(editor, 20), New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+            DragRight(editor, 20)
             Dim adjust As mapadjust1 = rig.Window(Of mapadjust1)()
             adjust.RadioButton2.Checked = True
             adjust.NumericUpDown1.Value = 5
@@ -123,9 +132,7 @@ Public Class MapTests
     Public Sub IgnitionAndAfrAdjustKeepTheirRanges()
         Using rig As New Rig()
             Dim spark As Form4 = rig.Open(Of Form4)(rig.main.MenuItem11)
-            spark.pressdown(Cell(spark, 40), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            spark.moveover(Cell(spark, 40), New MouseEventArgs(MouseButtons.Left, 0, 50, 5, 0))
-            spark.pressup(Cell(spark, 40), New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+            DragRight(spark, 40)
             Dim adjust As mapadjusts2 = rig.Window(Of mapadjusts2)()
             adjust.NumericUpDown1.Value = 7.5D
             adjust.Button1.PerformClick()
@@ -134,9 +141,7 @@ Public Class MapTests
             adjust.Close()
 
             Dim afr As afrtargetmap = rig.Open(Of afrtargetmap)(rig.main.MenuItem43)
-            afr.pressdown(Cell(afr, 40), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            afr.moveover(Cell(afr, 40), New MouseEventArgs(MouseButtons.Left, 0, 50, 5, 0))
-            afr.pressup(Cell(afr, 40), New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+            DragRight(afr, 40)
             adjust = rig.Window(Of mapadjusts2)()
             adjust.NumericUpDown1.Value = 5
             adjust.Button1.PerformClick()

@@ -63,6 +63,13 @@ Public Class Rig
     End Sub
 
     ''' <summary>
+    ''' A path for a new file in the temporary folder.
+    ''' </summary>
+    Public Shared Function NewFile(ByVal extension As String) As String
+        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
+    End Function
+
+    ''' <summary>
     ''' Pumps messages until the condition holds; fails the test after the timeout (seconds).
     ''' </summary>
     Public Sub Until(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 10)

@@ -2,10 +2,6 @@
 ''' The serial link's jobs, through the main window against the ECU stand-in.
 ''' </summary>
 Public Class SerialTests
-    Private Shared Function NewFile(ByVal extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
-    End Function
-
     <Fact>
     Public Sub ConnectsAndReadsThePages()
         Using rig As New Rig()
@@ -44,7 +40,7 @@ Public Class SerialTests
 
     <Fact>
     Public Sub SavedCalibrationLoadsBackAndIsBurned()
-        Dim file As String = NewFile(".cal")
+        Dim file As String = Rig.NewFile(".cal")
         Using rig As New Rig()
             rig.Answer(file)
             rig.Press(rig.main.ToolBarButton2)
@@ -65,7 +61,7 @@ Public Class SerialTests
 
     <Fact>
     Public Sub IncompatibleFileIsRefusedAndNothingBurned()
-        Dim file As String = NewFile(".cal")
+        Dim file As String = Rig.NewFile(".cal")
         IO.File.WriteAllText(file, "SOME OTHER MAP" & vbLf & "1 2 3" & vbLf)
         Using rig As New Rig()
             Dim kept() As Byte = CType(rig.ecu.burned(0).Clone(), Byte())
@@ -82,8 +78,8 @@ Public Class SerialTests
 
     <Fact>
     Public Sub PcLogStartsStopsAndStartsAgain()
-        Dim first As String = NewFile(".csv")
-        Dim second As String = NewFile(".csv")
+        Dim first As String = Rig.NewFile(".csv")
+        Dim second As String = Rig.NewFile(".csv")
         Using rig As New Rig()
             rig.Answer(first)
             rig.Press(rig.main.ToolBarButton12)

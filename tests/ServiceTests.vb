@@ -2,13 +2,9 @@
 ''' The ECU services: crank sensor diagnostics, the SD card and the password.
 ''' </summary>
 Public Class ServiceTests
-    Private Shared Function NewFile(ByVal extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
-    End Function
-
     <Fact>
     Public Sub CrankTimingsFollowTheEngineAndExport()
-        Dim file As String = NewFile(".txt")
+        Dim file As String = Rig.NewFile(".txt")
         Using rig As New Rig()
             Dim crank As crankdiagnostics = rig.Open(Of crankdiagnostics)(rig.main.MenuItem89)
             rig.Until(Function() rpm > 300)
@@ -41,8 +37,8 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub SdCardShowsBlocksDownloadsAndErases()
-        Dim download As String = NewFile(".csv")
-        Dim empty As String = NewFile(".csv")
+        Dim download As String = Rig.NewFile(".csv")
+        Dim empty As String = Rig.NewFile(".csv")
         Using rig As New Rig()
             Dim card As readsd = rig.Open(Of readsd)(rig.main.MenuItem10)
             Assert.Equal("Card ready...", card.Label1.Text)

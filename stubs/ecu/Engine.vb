@@ -80,15 +80,18 @@ Public Class Engine
             Dim r As Double = rpm + 15 * Math.Sin(i * 0.9 + time * 3)
             Dim revolution As Double = 0
             If r > 1 Then revolution = 60000 / r
-            Put16(tdc, i, revolution / 0.016)
-            Put16(tooth, i, revolution / teeth / 0.004)
+            Put16(tdc, i * 2, revolution / 0.016)
+            Put16(tooth, i * 2, revolution / teeth / 0.004)
         Next
     End Sub
 
-    Private Sub Put16(ByVal data() As Byte, ByVal i As Integer, ByVal value As Double)
-        Dim v As Integer = CInt(Math.Min(65535, value))
-        data(i * 2) = CByte(v And 255)
-        data(i * 2 + 1) = CByte(v \ 256)
+    ''' <summary>
+    ''' A value as 16 bits, low byte first, at data(offset) and data(offset + 1).
+    ''' </summary>
+    Private Sub Put16(ByVal data() As Byte, ByVal offset As Integer, ByVal value As Double)
+        Dim v As Integer = CInt(Limit(value, 0, 65535))
+        data(offset) = CByte(v And 255)
+        data(offset + 1) = CByte(v \ 256)
     End Sub
 
     ''' <summary>
@@ -290,12 +293,12 @@ Public Class Engine
             livebytes(4) = CByte(Limit(coolant + 55, 0, 255))
             livebytes(5) = CByte(Limit(airtemp + 55, 0, 255))
             livebytes(6) = CByte(Limit(volts * 8, 0, 255))
-            Put16(livebytes, 0, Limit(rpm, 0, 65535))
-            PutMicro(7, pw)
-            PutMicro(9, 0)
-            PutMicro(11, opening)
+            Put16(livebytes, 0, rpm)
+            Put16(livebytes, 7, pw * 1000)
+            Put16(livebytes, 9, 0)
+            Put16(livebytes, 11, opening * 1000)
             livebytes(13) = CByte(Limit(advance * 2 + 40, 0, 255))
-            PutMicro(14, dwell)
+            Put16(livebytes, 14, dwell * 1000)
             livebytes(16) = CByte(Limit(idleduty * 2, 0, 255))
             livebytes(17) = CByte(Limit(pw * rpm / 1200 * 2, 0, 255))
             livebytes(18) = 0
@@ -314,15 +317,6 @@ Public Class Engine
             livebytes(30) = CByte(loadbin)
             livebytes(31) = 1
         End SyncLock
-    End Sub
-
-    ''' <summary>
-    ''' A time in ms as 16 bits of microseconds at livebytes(i) and livebytes(i + 1).
-    ''' </summary>
-    Private Sub PutMicro(ByVal i As Integer, ByVal ms As Double)
-        Dim us As Integer = CInt(Limit(ms * 1000, 0, 65535))
-        livebytes(i) = CByte(us And 255)
-        livebytes(i + 1) = CByte(us \ 256)
     End Sub
 End Class
 
