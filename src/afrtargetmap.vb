@@ -19,7 +19,12 @@ Public Class afrtargetmap
         Return 10 + value * 0.0392
     End Function
 
-    Protected Overrides Function pagebyte(ByVal value As Double) As Integer
+    ''' <summary>
+    ''' One byte is 0.0392 AFR, finer than the one decimal shown: a cell that still shows its stored
+    ''' byte keeps it.
+    ''' </summary>
+    Protected Overrides Function pagebyte(ByVal value As Double, ByVal stored As Integer) As Integer
+        If value.ToString("n1") = cellvalue(stored).ToString("n1") Then Return stored
         Return CInt((value - 10) / 0.0392)
     End Function
 

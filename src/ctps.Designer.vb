@@ -61,7 +61,7 @@ Partial Class ctps
         Me.GroupBox1.Controls.Add(Me.Button2)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 4)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(304, 80)
+        Me.GroupBox1.Size = New System.Drawing.Size(376, 80)
         Me.GroupBox1.TabStop = False
         '
         'GroupBox2
@@ -72,7 +72,7 @@ Partial Class ctps
         Me.GroupBox2.Controls.Add(Me.TextBox4)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 92)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(304, 80)
+        Me.GroupBox2.Size = New System.Drawing.Size(376, 80)
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Live"
         '
@@ -170,7 +170,7 @@ Partial Class ctps
         'ctps
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(320, 213)
+        Me.ClientSize = New System.Drawing.Size(392, 213)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.Button3)

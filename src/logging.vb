@@ -1022,9 +1022,12 @@ Private logoptions(24) As Integer
                     ' screenshot captures both.
                     Dim oBitmap As Bitmap = New Bitmap(Panel6.DisplayRectangle.Width, Panel6.DisplayRectangle.Height)
                     Dim oGrp As Graphics = Graphics.FromImage(oBitmap)
-                    ' The panel and its children paint themselves into the bitmap; user32's
-                    ' WM_PRINT, which did this before, is not there under Mono.
+                    ' The panel, then the chart and the strip at their places in it, paint
+                    ' themselves into the bitmap; user32's WM_PRINT, which did this before, is not
+                    ' there under Mono, whose DrawToBitmap leaves out a panel's children.
                     Panel6.DrawToBitmap(oBitmap, New Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
+                    Panel2.DrawToBitmap(oBitmap, Panel2.Bounds)
+                    Panel14.DrawToBitmap(oBitmap, Panel14.Bounds)
 
                     oBitmap.Save(sFile)
                     oGrp.Dispose()

@@ -25,6 +25,16 @@ Public Class mapadjust1
     End Sub
 
     Protected Overridable Sub apply(ByVal func As Integer)
-        RaiseEvent changeval(func, CInt(NumericUpDown1.Value))
+        RaiseEvent changeval(func, CInt(shownvalue()))
     End Sub
+
+    ''' <summary>
+    ''' The number shown in the box, held to its limits. Mono's NumericUpDown can leave Value at the
+    ''' last number applied when one character has been typed since.
+    ''' </summary>
+    Protected Function shownvalue() As Decimal
+        Dim shown As Decimal
+        If Not Decimal.TryParse(NumericUpDown1.Text, shown) Then Return NumericUpDown1.Value
+        Return Math.Min(Math.Max(shown, NumericUpDown1.Minimum), NumericUpDown1.Maximum)
+    End Function
 End Class

@@ -16,6 +16,6 @@ Public Class mapadjusts2
     End Sub
 
     Protected Overrides Sub apply(ByVal func As Integer)
-        RaiseEvent changeval(func, NumericUpDown1.Value)
+        RaiseEvent changeval(func, shownvalue())
     End Sub
 End Class

@@ -45,7 +45,7 @@ Public Class spark2form
         Return (value - 40) / 2
     End Function
 
-    Protected Overridable Function pagebyte(ByVal value As Double) As Integer
+    Protected Overridable Function pagebyte(ByVal value As Double, ByVal stored As Integer) As Integer
         Return CInt(value * 2 + 40)
     End Function
 
@@ -798,7 +798,7 @@ Public Class spark2form
         For i = 0 To 251
             ' Stored byte is twice the advance plus 40, so each step is half a degree: 10.5
             ' degrees becomes 61, -20 becomes 0 and 49 becomes 138.
-            sparkpage(i) = pagebyte(CDbl(Buttons(i).Text))
+            sparkpage(i) = pagebyte(CDbl(Buttons(i).Text), sparkpage(i))
         Next i
     End Sub
 

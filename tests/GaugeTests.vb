@@ -84,7 +84,12 @@ Public Class GaugeTests
             rig.Answer(shot)
             viewer.Button3.PerformClick()
             rig.Until(Function() IO.File.Exists(shot))
-            Assert.Equal(viewer.Panel6.DisplayRectangle.Width, Image.FromFile(shot).Width)
+            Dim saved As New Bitmap(shot)
+            Assert.Equal(viewer.Panel6.DisplayRectangle.Width, saved.Width)
+            Dim chart As Color = Picture(viewer.Panel2).GetPixel(110, 200)
+            Assert.NotEqual(saved.GetPixel(0, 0), chart)
+            Assert.Equal(chart, saved.GetPixel(viewer.Panel2.Left + 110, viewer.Panel2.Top + 200))
+            saved.Dispose()
 
             IO.File.WriteAllText(log, "RPM,Load" & vbLf & "1,2" & vbLf)
             rig.Answer(log, "OK")

@@ -109,13 +109,13 @@ Public Class MapTests
             DragRight(editor, 20)
             Dim adjust As mapadjust1 = rig.Window(Of mapadjust1)()
             adjust.RadioButton2.Checked = True
-            adjust.NumericUpDown1.Value = 5
+            adjust.NumericUpDown1.Text = "5"
             adjust.Button1.PerformClick()
             rig.Served()
             Assert.Equal(first + 5, CInt(page(20)))
             Assert.Equal(second + 5, CInt(page(21)))
             adjust.RadioButton3.Checked = True
-            adjust.NumericUpDown1.Value = 2
+            adjust.NumericUpDown1.Text = "2"
             adjust.Button1.PerformClick()
             rig.Served()
             Assert.Equal(second + 3, CInt(page(21)))
@@ -125,29 +125,39 @@ Public Class MapTests
     End Sub
 
     ''' <summary>
-    ''' The ignition adjust window sets in half degrees; on the target AFR map a set below 10 is
-    ''' held at 10.0.
+    ''' The ignition adjust window sets in half degrees.
     ''' </summary>
     <Fact>
-    Public Sub IgnitionAndAfrAdjustKeepTheirRanges()
+    Public Sub IgnitionAdjustSetsHalfDegrees()
         Using rig As New Rig()
             Dim spark As Form4 = rig.Open(Of Form4)(rig.main.MenuItem11)
             DragRight(spark, 40)
             Dim adjust As mapadjusts2 = rig.Window(Of mapadjusts2)()
-            adjust.NumericUpDown1.Value = 7.5D
+            adjust.NumericUpDown1.Text = "7.5"
             adjust.Button1.PerformClick()
             rig.Served()
             Assert.Equal(55, CInt(rig.ecu.pages(1)(41)))
-            adjust.Close()
+        End Using
+    End Sub
 
+    ''' <summary>
+    ''' On the target AFR map a set below 10 is held at 10.0, and the write leaves every other
+    ''' cell's byte as it was, though the cells show only one decimal.
+    ''' </summary>
+    <Fact>
+    Public Sub AfrAdjustChangesOnlyTheSelectedCells()
+        Using rig As New Rig()
             Dim afr As afrtargetmap = rig.Open(Of afrtargetmap)(rig.main.MenuItem43)
+            Dim before() As Byte = CType(rig.ecu.pages(8).Clone(), Byte())
             DragRight(afr, 40)
-            adjust = rig.Window(Of mapadjusts2)()
-            adjust.NumericUpDown1.Value = 5
+            Dim adjust As mapadjusts2 = rig.Window(Of mapadjusts2)()
+            adjust.NumericUpDown1.Text = "5"
             adjust.Button1.PerformClick()
             rig.Served()
             Assert.Equal("10.0", Cell(afr, 41).Text)
-            Assert.Equal(0, CInt(rig.ecu.pages(8)(41)))
+            before(40) = 0
+            before(41) = 0
+            Assert.Equal(before, rig.ecu.pages(8))
         End Using
     End Sub
 End Class
