@@ -1021,7 +1021,6 @@ Private logoptions(24) As Integer
                     ' Panel6 contains both the main chart and the strip below it, so the
                     ' screenshot captures both.
                     Dim oBitmap As Bitmap = New Bitmap(Panel6.DisplayRectangle.Width, Panel6.DisplayRectangle.Height)
-                    Dim oGrp As Graphics = Graphics.FromImage(oBitmap)
                     ' The panel, then the chart and the strip at their places in it, paint
                     ' themselves into the bitmap; user32's WM_PRINT, which did this before, is not
                     ' there under Mono, whose DrawToBitmap leaves out a panel's children.
@@ -1030,8 +1029,6 @@ Private logoptions(24) As Integer
                     Panel14.DrawToBitmap(oBitmap, Panel14.Bounds)
 
                     oBitmap.Save(sFile)
-                    oGrp.Dispose()
-                    oGrp = Nothing
                     oBitmap = Nothing
 
                 End If
