@@ -212,11 +212,12 @@ Public Class LineGraph
         objBitmap = New Bitmap(Width, Height)
         objGraphics = Graphics.FromImage(objBitmap)
         Dim i As Integer
+        Dim labelfont As New Font("Verdana", 7, FontStyle.Regular)
 
         ' Seven vertical lines, one every 100 px, at x 110 to 710.
         If showgrid = True Then
             For i = 110 To 110 + 6 * 100 Step 100
-                objGraphics.DrawLine(New Pen(New SolidBrush(Color.DarkGray)), i, 405, i, 5)
+                objGraphics.DrawLine(Pens.DarkGray, i, 405, i, 5)
             Next
         End If
 
@@ -224,7 +225,7 @@ Public Class LineGraph
         ' the bottom one at 405.
         For i = 5 To 405 Step 20
             If showgrid = True Then
-                objGraphics.DrawLine(New Pen(New SolidBrush(Color.DarkGray)), 10, i, 810, i)
+                objGraphics.DrawLine(Pens.DarkGray, 10, i, 810, i)
             End If
             ' The label is 10125 - 25 * y. That gives 10000 at the top row (y 5), falling by 500
             ' per row to 500 at y 385. Units outside 0 to 8 get grid lines but no labels.
@@ -235,8 +236,8 @@ Public Class LineGraph
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
                     ' Drawing at y - 6 sits the 7 pt text roughly centred on its row.
                     objGraphics.DrawString(10125 - CDbl((i * 25).ToString), _
-                    New Font("Verdana", 7, FontStyle.Regular), _
-                    New SolidBrush(Color.Black), 15, i - 6)
+                    labelfont, _
+                    Brushes.Black, 15, i - 6)
                 End If
 
             ElseIf unit = 1 Then
@@ -246,8 +247,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString(101.25 - CDbl((i * 0.25).ToString), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString(101.25 - CDbl((i * 0.25).ToString), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 2 Or unit = 3 Then
                 ' 203.1875 - 0.6375 * y gives 200.00 at the top and drops by 12.75 per row, down
@@ -256,8 +257,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((203.1875 - (CDbl(i) * 0.6375)).ToString("n2"), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((203.1875 - (CDbl(i) * 0.6375)).ToString("n2"), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 4 Then
                 ' Same step as units 2 and 3, shifted up by 55, so the top row reads 255.00.
@@ -265,8 +266,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((258.1875 - (CDbl(i) * 0.6375)).ToString("n2"), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((258.1875 - (CDbl(i) * 0.6375)).ToString("n2"), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 5 Then
                 ' 17.2125 - 0.0425 * y gives 17.00 at the top and drops by 0.85 per row.
@@ -274,8 +275,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((17.2125 - (CDbl(i) * 0.0425)).ToString("n2"), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((17.2125 - (CDbl(i) * 0.0425)).ToString("n2"), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 6 Then
                 ' 16.524 - 0.0408 * y gives 16.32 at the top and drops by 0.816 per row, shown to
@@ -284,8 +285,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((16.524 - (CDbl(i) * 0.0408)).ToString("n2"), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((16.524 - (CDbl(i) * 0.0408)).ToString("n2"), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 7 Then
                 ' 50.875 - 0.175 * y gives 50.0 at the top and drops by 3.5 per row, shown to one
@@ -294,8 +295,8 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((50.875 - (CDbl(i) * 0.175)).ToString("n1"), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((50.875 - (CDbl(i) * 0.175)).ToString("n1"), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             ElseIf unit = 8 Then
                 ' Same values as unit 1, but with default number formatting.
@@ -303,14 +304,15 @@ Public Class LineGraph
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
-                    objGraphics.DrawString((101.25 - (CDbl(i) * 0.25)).ToString(), New Font("Verdana", 7, FontStyle.Regular), _
-                     New SolidBrush(Color.Black), 15, i - 6)
+                    objGraphics.DrawString((101.25 - (CDbl(i) * 0.25)).ToString(), labelfont, _
+                     Brushes.Black, 15, i - 6)
                 End If
             End If
         Next
         ' Left and right borders, drawn after the grid so they sit over its ends.
         objGraphics.DrawLine(New Pen(New SolidBrush(Color.Black), 2), 10, 405, 10, 5)
         objGraphics.DrawLine(New Pen(New SolidBrush(Color.Black), 2), 810, 405, 810, 5)
+        labelfont.Dispose()
     End Sub
 
     ''' <summary>
@@ -359,7 +361,9 @@ Public Class LineGraph
 
         ' The baseline is Height - 5, so with Height 410 it meets the bottom axis at y 405. For
         ' example, y 200 with mult 2 is drawn at 405 - 100 = 305.
-        objGraphics.DrawLine(New Pen(New SolidBrush(GraphColor), 1), ix1, Height - 5 - y1, ix2, Height - 5 - y2)
+        Using linepen As New Pen(GraphColor, 1)
+            objGraphics.DrawLine(linepen, ix1, Height - 5 - y1, ix2, Height - 5 - y2)
+        End Using
 
     End Sub
 

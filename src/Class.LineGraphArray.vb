@@ -198,10 +198,11 @@ Public Class LineGraph5
         Dim j As Integer = 10
         Dim i As Integer
         Dim count As Integer = 0
+        Dim labelfont As New Font("verdana", 7)
 
         For i = 0 To 800 Step 10
             If j = 10 Then
-                objGraphics.DrawLine(New Pen(New SolidBrush(Color.Black)), 810 - i, 5, 810 - i, 14)
+                objGraphics.DrawLine(Pens.Black, 810 - i, 5, 810 - i, 14)
                 ' 100 px covers 10, 5 and 2.5 x units in LineGraph at zoom 0, 1 and higher. The
                 ' label step shrinks by the same 1, 2 and 4, so an XSlice of 10 matches that
                 ' spacing.
@@ -213,8 +214,8 @@ Public Class LineGraph5
                     ' count up from the left. At zoom 0 the labels step by XSlice: XSlice 10 with
                     ' logstart 30 gives 30, 40, 50.
                     objGraphics.DrawString(Convert.ToString(iSlices * count + logstarttime), _
-                    New Font("verdana", 7), _
-                    New SolidBrush(Color.Black), 10 + i - 10, 15)
+                    labelfont, _
+                    Brushes.Black, 10 + i - 10, 15)
 
                 ElseIf zoomlevel = 1 Then
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
@@ -223,16 +224,16 @@ Public Class LineGraph5
                     ' This equals logstart + count * XSlice / 2, which gives 30, 35, 40 for the
                     ' example above.
                     objGraphics.DrawString((CDbl(Convert.ToString(iSlices * count + logstarttime * 2)) / 2), _
-                    New Font("verdana", 7), _
-                    New SolidBrush(Color.Black), 10 + i - 10, 15)
+                    labelfont, _
+                    Brushes.Black, 10 + i - 10, 15)
                 Else
                     objGraphics.SmoothingMode = SmoothingMode.HighQuality
                     objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
                     objGraphics.CompositingQuality = CompositingQuality.HighQuality
                     ' Any other zoom divides the step by 4, giving 30, 32.5, 35.
                     objGraphics.DrawString((CDbl(Convert.ToString(iSlices * count + logstarttime * 4)) / 4), _
-                    New Font("verdana", 7), _
-                    New SolidBrush(Color.Black), 10 + i - 10, 15)
+                    labelfont, _
+                    Brushes.Black, 10 + i - 10, 15)
 
                 End If
                 ' Resetting j makes the next long tick come ten ticks later. count moves to the
@@ -241,11 +242,12 @@ Public Class LineGraph5
                 Math.Min(System.Threading.Interlocked.Increment(count), count - 1)
 
             Else
-                objGraphics.DrawLine(New Pen(New SolidBrush(Color.Black)), 810 - i, 7, 810 - i, 12)
+                objGraphics.DrawLine(Pens.Black, 810 - i, 7, 810 - i, 12)
             End If
             Math.Min(System.Threading.Interlocked.Increment(j), j - 1)
         Next
 
+        labelfont.Dispose()
     End Sub
 
     ''' <summary>
@@ -303,8 +305,9 @@ Public Class LineGraph5
     ''' Height 400, row 4 goes to x 175, y 225.
     ''' </summary>
     Public Sub CreateLineTitle(ByVal Title As String, ByVal _GraphColor As Color, ByVal row As Integer, ByVal col As Integer)
-        ' Needs the bitmap from InitializeGraph. The stored Graphics is replaced by this new one
-        ' on the same bitmap, so later drawing goes through it.
+        ' Needs the bitmap from InitializeGraph. The stored Graphics is disposed and replaced by
+        ' this new one on the same bitmap, so later drawing goes through it.
+        objGraphics.Dispose()
         objGraphics = Graphics.FromImage(objBitmap)
         objGraphics.SmoothingMode = SmoothingMode.HighQuality
         objGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit

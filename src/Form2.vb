@@ -8,7 +8,6 @@ Public Class Form2
     Dim lines(8) As Panel
     Dim Buttons(252) As sites
     Dim t As Threading.Thread
-    Dim gui As Threading.Thread
     Dim traceenable As Boolean = False
     Dim powerenable As Boolean = False
     Dim view As Integer = 0
@@ -533,37 +532,40 @@ Public Class Form2
         End If
     End Sub
     ''' <summary>
-    ''' Runs on its own thread. writtencheck is cleared before the thread starts and set again here,
-    ''' so at most one send is in flight.
+    ''' Runs on the window's thread, as it reads the cells. writtencheck is cleared before the call
+    ''' and set again here, also when a cell that is not a number stops the send.
     ''' </summary>
     Private Sub gosend()
-        senddataout()
-        RaiseEvent writef1byte()
-        If showingfuel13d = True Then
-            fuel13dform.update3d()
-        End If
-        writtencheck = True
+        Try
+            senddataout()
+            RaiseEvent writef1byte()
+            If showingfuel13d = True Then
+                fuel13dform.update3d()
+            End If
+        Finally
+            writtencheck = True
+        End Try
     End Sub
     'core 3d map keypress control
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If view = 0 Then
             Dim i As Integer
-            ' Enter writes the whole table. A cell over 255 or under 0 reverts to page0 and the
-            ' throw shows the range message; text that is not a number throws from the comparison
-            ' itself and reaches the same message.
+            ' Enter writes the whole table. A blank cell takes its page0 value back. A cell over
+            ' 255 or under 0 reverts to page0 and the throw shows the range message; text that is
+            ' not a number throws from the comparison itself and reaches the same message.
             If e.KeyCode = Keys.Enter Then
                 Try
                     max = 0
                     min = 255
                     changedsite(keysitey * 18 + keysitex) = True
                     For i = 0 To 251
+                        If Buttons(i).Text = "" Then
+                            Buttons(i).Text = page0(i)
+                        End If
                         If Buttons(i).Text > max Then
                             max = Buttons(i).Text
                         ElseIf Buttons(i).Text < min Then
                             min = Buttons(i).Text
-                        End If
-                        If Buttons(i).Text = "" Then
-                            Buttons(i).Text = page0((keysitey * 18) + keysitex)
                         End If
 
                         If (Buttons(i).Text > 255) Or (Buttons(i).Text < 0) Then
@@ -599,9 +601,7 @@ Public Class Form2
                         End If
                         If writtencheck = True Then
                             writtencheck = False
-                            gui = New Threading.Thread(AddressOf gosend)
-                            gui.IsBackground = True
-                            gui.Start()
+                            gosend()
                         End If
                     End If
                     Buttons(((keysitey * 18) + keysitex)).SelectAll()
@@ -617,9 +617,7 @@ Public Class Form2
                         End If
                         If writtencheck = True Then
                             writtencheck = False
-                            gui = New Threading.Thread(AddressOf gosend)
-                            gui.IsBackground = True
-                            gui.Start()
+                            gosend()
                         End If
                     End If
                     Buttons(((keysitey * 18) + keysitex)).SelectAll()
@@ -775,18 +773,19 @@ Public Class Form2
         If view = 0 Then
             For i = 0 To 251
                 ' Inverse of copydatain for the current view; views 1 and 2 divide by the factors
-                ' used there.
+                ' used there, and a cell that still shows its stored step as copydatain does keeps
+                ' that step, as the rounded display cannot give it back.
                 page0(i) = Buttons(i).Text
             Next
         ElseIf view = 1 Then
             For i = 0 To 251
-                page0(i) = ((Buttons(i).Text) / (injres / 1000))
+                If Buttons(i).Text <> (page0(i) * (injres / 1000)).ToString("N2") Then page0(i) = ((Buttons(i).Text) / (injres / 1000))
             Next
         Else 'view = 2 for duty cycle
             Dim rpm As Integer
             For i = 0 To 251
                 rpm = page5(((i Mod 18) + 141))
-                page0(i) = ((Buttons(i).Text) / (0.0833 * rpm)) / (injres / 1000)
+                If Buttons(i).Text <> CType(((page0(i) * (injres / 1000)) * 0.0833 * rpm), Integer) Then page0(i) = ((Buttons(i).Text) / (0.0833 * rpm)) / (injres / 1000)
             Next
         End If
     End Sub
@@ -824,7 +823,8 @@ Public Class Form2
             fuel13dform.drawgraph()
         End If
         ' Every cell is enabled first so that a change in page5(85), page5(86) or page5(159) takes
-        ' effect on reload. When page5(159) is nonzero, only row 0 stays editable.
+        ' effect on reload. When page5(159) is nonzero, only row 0 stays editable and holds the
+        ' cursor.
         For i As Integer = 0 To 251
             Buttons(i).Enabled = True
         Next
@@ -856,6 +856,9 @@ Public Class Form2
             For i As Integer = 18 To 251
                 Buttons(i).Enabled = False
             Next
+            minloadsite = 0
+            maxloadsite = 0
+            keysitey = 0
         End If
     End Sub
     'SUB: Resets the cell colours and highlights the current site

@@ -131,7 +131,7 @@ Public Class Form8
             arY(11) = (CDbl(gaps(7)) - CDbl(gaps(6))) / 6
             arY(12) = (CDbl(gaps(8)) - CDbl(gaps(7))) / 6
             arY(13) = (CDbl(gaps(9)) - CDbl(gaps(8))) / 6
-            arY(14) = (CDbl(gaps(10))) / 6
+            arY(14) = (CDbl(gaps(10)) - CDbl(gaps(9))) / 6
             arY(15) = (CDbl(gaps(11)) - CDbl(gaps(10))) / 6
             arY(16) = (CDbl(gaps(12)) - CDbl(gaps(11))) / 6
             arY(17) = (CDbl(gaps(13)) - CDbl(gaps(12))) / 6
@@ -199,6 +199,8 @@ Public Class Form8
             graph.YAxis = arY
             graph.mult = 1
             graph.CreateGraph(System.Drawing.Color.CadetBlue)
+            If bmp IsNot Nothing Then bmp.Dispose()
+            If mybrush5 IsNot Nothing Then mybrush5.Dispose()
             bmp = graph.GetGraph()
             mybrush5 = New System.Drawing.TextureBrush(bmp)
             Panel200.Invalidate()

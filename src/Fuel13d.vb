@@ -42,6 +42,7 @@ Public Class Fuel13d
     End Sub
 
     Public Sub drawgraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub
@@ -79,7 +80,7 @@ Public Class Fuel13d
             Panel1.Visible = False
         End If
 
-        If pos2 > 216 Or pos2 < 0 Then
+        If pos2 > 215 Or pos2 < 0 Then
             Panel2.Visible = False
         Else
             Panel2.Visible = True
@@ -280,7 +281,7 @@ Public Class Fuel13d
         ' Starting at 1 keeps the division below from being by zero and leaves an all-zero map
         ' flat.
         Dim highest As Integer = 1
-        For j = 18 To 234
+        For j = 18 To 233
             If page0(j) > highest Then
                 highest = page0(j)
             End If
@@ -388,6 +389,7 @@ Public Class Fuel13d
         End If
     End Sub
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub

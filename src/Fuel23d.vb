@@ -56,6 +56,7 @@ Public Class Fuel23d
         e.Handled = True
     End Sub
     Public Sub drawgraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub
@@ -92,7 +93,7 @@ Public Class Fuel23d
             Panel1.Visible = False
         End If
 
-        If pos2 > 216 Or pos2 < 0 Then
+        If pos2 > 215 Or pos2 < 0 Then
             Panel2.Visible = False
         Else
             Panel2.Visible = True
@@ -267,7 +268,7 @@ Public Class Fuel23d
 
 
         'get max fuel load
-        For b = 18 To 234
+        For b = 18 To 233
             ' maxload starts at 1, so the scaling below never divides by zero when every cell is 0
             ' or less.
             If page7(b) > maxload Then maxload = page7(b)
@@ -351,8 +352,9 @@ Public Class Fuel23d
             bm_bytes.ImageBytes(pos + 2) = new_r
         End If
     End Sub
-    'update 3d map without disposing
+    'update 3d map without closing the window
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub

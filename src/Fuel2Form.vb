@@ -6,7 +6,6 @@ Public Class fuel2form
     Private lines(8) As Panel
     Private Buttons(252) As sites
     Dim t As Thread
-    Dim gui As Thread
     Dim traceenable As Boolean = False
     Dim powerenable As Boolean = False
     Dim view As Integer = 0
@@ -537,12 +536,15 @@ Public Class fuel2form
         End If
     End Sub
     Private Sub gosend()
-        senddataout()
-        RaiseEvent writebyte()
-        If showingfuel23d = True Then
-            fuel23dform.update3d()
-        End If
-        writtencheck = True
+        Try
+            senddataout()
+            RaiseEvent writebyte()
+            If showingfuel23d = True Then
+                fuel23dform.update3d()
+            End If
+        Finally
+            writtencheck = True
+        End Try
     End Sub
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim angle As Integer
@@ -558,13 +560,13 @@ Public Class fuel2form
                     min = 255
                     changedsite((keysitey * 18) + keysitex) = True
                     For angle = 0 To 251
+                        If Buttons(angle).Text = "" Then
+                            Buttons(angle).Text = CType(page7(angle), String)
+                        End If
                         If Buttons(angle).Text > max Then
                             max = CType(Buttons(angle).Text, Integer)
                         ElseIf Buttons(angle).Text < min Then
                             min = CType(Buttons(angle).Text, Integer)
-                        End If
-                        If Buttons(angle).Text = "" Then
-                            Buttons(angle).Text = CType(page7((keysitey * 18) + keysitex), String)
                         End If
 
                         If Buttons(angle).Text > 255 Or Buttons(angle).Text < 0 Then
@@ -595,14 +597,11 @@ Public Class fuel2form
                         If CType(Buttons((keysitey * 18) + keysitex).Text, Double) > max Then
                             max = CType(Buttons((keysitey * 18) + keysitex).Text, Integer)
                         End If
-                        ' writtencheck allows one send thread at a time. Further presses while one
-                        ' runs start no new thread, and gosend sets writtencheck back when it
+                        ' gosend sends the step at once and sets writtencheck back when it
                         ' finishes.
                         If writtencheck = True Then
                             writtencheck = False
-                            gui = New Thread(AddressOf gosend)
-                            gui.IsBackground = True
-                            gui.Start()
+                            gosend()
                         End If
 
                     End If
@@ -620,9 +619,7 @@ Public Class fuel2form
                         End If
                         If writtencheck = True Then
                             writtencheck = False
-                            gui = New Thread(AddressOf gosend)
-                            gui.IsBackground = True
-                            gui.Start()
+                            gosend()
                         End If
                     End If
                     Buttons((keysitey * 18) + keysitex).SelectAll()
@@ -789,15 +786,16 @@ Public Class fuel2form
             Next
         ElseIf view = 1 Then
             For siteadd = 0 To 251
-                page7(siteadd) = CType(CType(Buttons(siteadd).Text, Double) / (injres / 1000), Integer)
+                If Buttons(siteadd).Text <> (page7(siteadd) * (injres / 1000)).ToString("N2") Then page7(siteadd) = CType(CType(Buttons(siteadd).Text, Double) / (injres / 1000), Integer)
             Next
         Else
             Dim rpmtemp As Integer
             For siteadd = 0 To 251
                 rpmtemp = page5(((siteadd Mod 18) + 141))
                 ' Inverse of the duty-cycle conversion in copydatain; CType rounds to the nearest
-                ' whole step.
-                page7(siteadd) = CType(CType(Buttons(siteadd).Text, Double) / (0.0833 * rpmtemp) / (injres / 1000), Integer)
+                ' whole step. In both views a cell that still shows its stored step as copydatain
+                ' does keeps that step, as the rounded display cannot give it back.
+                If Buttons(siteadd).Text <> CType(CType(page7(siteadd) * (injres / 1000) * 0.0833 * rpmtemp, Integer), String) Then page7(siteadd) = CType(CType(Buttons(siteadd).Text, Double) / (0.0833 * rpmtemp) / (injres / 1000), Integer)
             Next
         End If
 
@@ -841,8 +839,8 @@ Public Class fuel2form
         For y = 0 To 251
             Buttons(y).Enabled = True
         Next
-        ' A non-zero page5(159) disables rows 1 to 13, leaving only row 0 editable. Otherwise
-        ' page5(85) and page5(86) decide whether rows 0 and 13 are in use.
+        ' A non-zero page5(159) disables rows 1 to 13, leaving only row 0 editable and the cursor
+        ' on it. Otherwise page5(85) and page5(86) decide whether rows 0 and 13 are in use.
         If page5(159) = 0 Then
 
             If page5(85) = 0 Then 'minimum load available
@@ -875,6 +873,9 @@ Public Class fuel2form
             For y = 18 To 251
                 Buttons(y).Enabled = False
             Next
+            minloadsite = 0
+            maxloadsite = 0
+            keysitey = 0
         End If
     End Sub
     Public Sub CheckColours()

@@ -58,7 +58,11 @@ Public Class accn
         TextBox100.BackColor = Color.FromArgb(255, 160, 122)
         TextBox100.Text = "Accelerating"
         TextBox200.Text = deltaload.ToString
-        highlightdelta()
+        ' A threshold box being retyped holds no number for now; the colours wait for it.
+        Try
+            highlightdelta()
+        Catch
+        End Try
         ' A zero delta puts every threshold box back to its own idle colour.
         If CDbl(deltaload.ToString) = 0 Then
             TextBox1.BackColor = Color.FromArgb(102, 255, 204)

@@ -88,6 +88,7 @@ Public Class afr
         g.FillEllipse(Brushes.DarkSlateGray, New Rectangle(90, 90, 20, 20))
         Dim bsh As New SolidBrush(Color.FromArgb(255, 10, 10, 10))
         g.FillEllipse(bsh, New Rectangle(92, 92, 16, 16))
+        bsh.Dispose()
 
     End Sub
 

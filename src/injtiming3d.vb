@@ -24,6 +24,7 @@ Public Class injtiming3d
     End Sub
 
     Public Sub makegraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap
         Invalidate()
     End Sub
@@ -389,6 +390,7 @@ Public Class injtiming3d
     ''' through OnPaint.
     ''' </summary>
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap
         Invalidate()
 

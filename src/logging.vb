@@ -347,13 +347,9 @@ Private logoptions(24) As Integer
         End If
         ' The log number is shown one-based.
         TextBox3.Text = CStr(CInt(selectedlog + 1))
-        Do While login.Peek() <> -1
-            logtemp = login.ReadLine
-            parts = logtemp.Split(CChar(","))
-            For x = 0 To UBound(parts)
-                Replace(parts(x), ",", "")
-
-            Next x
+        ' The seek above stops on the first row past logstarttime, still held in parts, so each
+        ' pass takes the row in parts and reads the next one at its end.
+        Do While CDbl(parts(1)) > logstarttime
             maxtime = CInt(parts(1))
             ' Collection stops at the first row past the window or from another log, so nothing
             ' after a gap or a log change is ever plotted here. Example: with logstarttime 30 at
@@ -386,7 +382,13 @@ Private logoptions(24) As Integer
             Else
                 Exit Do
             End If
+            If login.Peek() = -1 Then Exit Do
+            logtemp = login.ReadLine
+            parts = logtemp.Split(CChar(","))
+            For x = 0 To UBound(parts)
+                Replace(parts(x), ",", "")
 
+            Next x
         Loop
 
         ' Reads the rest of the file only to find the last time of the selected log. That end time
@@ -421,12 +423,11 @@ Private logoptions(24) As Integer
         If logstarttime >= 300 Then
             Button11.Enabled = True
         End If
-        ' Pins the first sample to the left edge, because times are stored relative to
-        ' logstarttime.
-        time(0) = CInt(0)
-
         ' With no rows in the window, the previous bitmap and brush stay on screen.
         If time.Count <> 0 Then
+            ' Pins the first sample to the left edge, because times are stored relative to
+            ' logstarttime.
+            time(0) = CInt(0)
             If showingrpm Then
                 ' The same LineGraph is reused for every series, so XAxis, YAxis and mult must be
                 ' set again before each CreateGraph call.
@@ -484,9 +485,11 @@ Private logoptions(24) As Integer
                 lg.CreateGraph(Color.DimGray)
             End If
 
+            If mybrush IsNot Nothing Then mybrush.Dispose()
             mygraph = lg.GetGraph()
 
             mybrush = New System.Drawing.TextureBrush(mygraph)
+            mygraph.Dispose()
 
             Panel2.Invalidate()
 
@@ -511,9 +514,11 @@ Private logoptions(24) As Integer
             lg6.XAxis = time
             lg6.YAxis = time
             lg6.CreateGraph(Color.Red)
+            If mybrush5 IsNot Nothing Then mybrush5.Dispose()
             mygraph5 = lg6.GetGraph()
 
             mybrush5 = New System.Drawing.TextureBrush(mygraph5)
+            mygraph5.Dispose()
 
             Panel14.Invalidate()
 
@@ -1028,8 +1033,8 @@ Private logoptions(24) As Integer
                     Panel2.DrawToBitmap(oBitmap, Panel2.Bounds)
                     Panel14.DrawToBitmap(oBitmap, Panel14.Bounds)
 
-                    oBitmap.Save(sFile)
-                    oBitmap = Nothing
+                    oBitmap.Save(sFile, Imaging.ImageFormat.Bmp)
+                    oBitmap.Dispose()
 
                 End If
 

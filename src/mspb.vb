@@ -23,10 +23,11 @@ Partial Public Class mspb
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            ' Saved first because the rescale needs both the old and new resolution.
+            ' Saved first because the rescale needs both the old and new resolution. The new one is
+            ' the stored step the ECU will use, e.g. 50 is kept as 12 and used as 52.
             oldinjres = injres
             page5(162) = CInt((NumericUpDown1.Value - 4) / 4)
-            injres = CInt(NumericUpDown1.Value)
+            injres = (page5(162) * 4) + 4
             If CheckBox1.Checked Then
                 Dim i As Integer
                 For i = 0 To 251

@@ -18,6 +18,7 @@ Public Class pwmmap3d
         t.Start()
     End Sub
     Public Sub makegraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub
@@ -277,6 +278,7 @@ Public Class pwmmap3d
         End If
     End Sub
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub

@@ -92,6 +92,8 @@ Public Class readsd
                 If .ShowDialog = DialogResult.OK Then
                     memfilename = .FileName
                     sw = New StreamWriter(memfilename)
+                    Button3.Enabled = False
+                    Button2.Text = "Cancel"
                     t = New Threading.Thread(AddressOf logdownload)
                     ' As a foreground thread, it keeps the process alive until the download ends.
                     t.IsBackground = False
@@ -128,8 +130,6 @@ Public Class readsd
         Dim psmod As Double = 64
         Dim time_int As Double = 0
         Dim s, s2 As String
-        Button3.Enabled = False
-        Button2.Text = "Cancel"
         Try
             memcardbusy = True
             readblock(0) 'block 0 tells us how many data block were logged
@@ -163,6 +163,8 @@ Public Class readsd
                     Thread.Sleep(10)
                     If canceldownload = True Then Exit While
                 End While
+                ' A cancel during the read leaves the last block in sdblock, so nothing is decoded.
+                If canceldownload = True Then Exit For
 
                 'decoding data block for log file here
                 If sdblock(0) = rpm_int Then
@@ -220,23 +222,31 @@ Public Class readsd
                     sw.WriteLine("{0,0}", s2)
 
                 Next i
-                ' Cancel is checked only after all 20 rows of the current block are written.
+                ' Cancel is checked again after the 20 rows of the current block are written.
                 If canceldownload = True Then Exit For
             Next memsteps
             Me.Invoke(myupdateform2)
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         ' The writer is closed and the cancel flag cleared even after an exception or a cancel, so
-        ' the next download starts fresh.
+        ' the next download starts fresh. The buttons are reset on the window's thread, unless the
+        ' window is gone.
         sw.Close()
         canceldownload = False
-        Button3.Enabled = True
-        Button2.Text = "Download"
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            Button3.Enabled = True
+                                            Button2.Text = "Download"
+                                        End Sub))
+        Catch
+        End Try
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         If sdcardfound = False Then Exit Sub
         If SDloggingstatus = True Then Exit Sub
+        Button2.Enabled = False
         u = New Threading.Thread(AddressOf carderase)
         u.IsBackground = False
         u.Start()
@@ -262,7 +272,6 @@ Public Class readsd
     End Sub
 
     Private Sub carderase()
-        Button2.Enabled = False
         Dim MsgButton As Integer
         Dim myscib1 As New MethodInvoker(AddressOf scib1)
         Dim myscib2 As New MethodInvoker(AddressOf scib2)
@@ -285,7 +294,7 @@ Public Class readsd
             Me.Invoke(myscib3)
 
         End If
-        Button2.Enabled = True
+        Me.Invoke(New MethodInvoker(Sub() Button2.Enabled = True))
     End Sub
 
 #End Region

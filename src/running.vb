@@ -195,6 +195,7 @@ Public Class running
         g.FillEllipse(Brushes.DarkSlateGray, New Rectangle(135, 135, 30, 30))
         Dim brush2 As New SolidBrush(Color.FromArgb(255, 10, 10, 10))
         g.FillEllipse(brush2, New Rectangle(137, 137, 26, 26))
+        brush2.Dispose()
     End Sub
 
     Private Sub drawFace2(ByVal g As Graphics)
@@ -209,6 +210,7 @@ Public Class running
         g.FillEllipse(Brushes.DarkSlateGray, New Rectangle(135, 135, 30, 30))
         Dim brush2 As New SolidBrush(Color.FromArgb(255, 10, 10, 10))
         g.FillEllipse(brush2, New Rectangle(137, 137, 26, 26))
+        brush2.Dispose()
 
     End Sub
     Private Sub clock_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles clock.Paint

@@ -63,6 +63,7 @@ Partial Public Class spark13d
     ''' Rebuilds the whole picture from the current tables, then repaints.
     ''' </summary>
     Public Sub drawgraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub
@@ -101,7 +102,7 @@ Partial Public Class spark13d
         Else
             Panel1.Visible = False
         End If
-        If pos2 > 216 Or pos2 < 0 Then
+        If pos2 > 215 Or pos2 < 0 Then
             Panel2.Visible = False
         Else
             Panel2.Visible = True
@@ -284,7 +285,7 @@ Partial Public Class spark13d
 
         ' q starts at 1, so a table whose values are all zero or below still divides by 1 rather
         ' than 0.
-        For A2 = 18 To 234
+        For A2 = 18 To 233
             If page1(A2) > q Then q = page1(A2)
         Next
 
@@ -380,6 +381,7 @@ Partial Public Class spark13d
 
 
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Invalidate()
     End Sub

@@ -51,6 +51,7 @@ Public Class spark23d
     Private m_Bitmap As Drawing.Bitmap
     Public Sub drawgraph()
         'Draw 3D grid, starting at the zero point of the 2d map
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub
@@ -85,7 +86,7 @@ Public Class spark23d
         Else
             Panel1.Visible = False
         End If
-        If pos2 > 216 Or pos2 < 0 Then
+        If pos2 > 215 Or pos2 < 0 Then
             Panel2.Visible = False
         Else
             Panel2.Visible = True
@@ -262,7 +263,7 @@ Public Class spark23d
         Next
         ' Starting at 1 keeps the divide below nonzero when the whole map is zero.
         Dim ceiling As Integer = 1
-        For tempint = 18 To 234
+        For tempint = 18 To 233
             If page6(tempint) > ceiling Then ceiling = page6(tempint)
         Next
         ' Heights are added only after every x position is chained, because the row and column
@@ -377,6 +378,7 @@ Public Class spark23d
     ''' Rebuilds the picture from the current page5 and page6 data.
     ''' </summary>
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub

@@ -14,7 +14,7 @@ Public Class spark2form
 
     Dim lines(8) As Panel
     Dim Buttons(252) As sites
-    Dim t, gui As System.Threading.Thread
+    Dim t As System.Threading.Thread
     Dim traceenable, powerenable As Boolean
     Dim loadedpage As Boolean = False
     Dim writtencheck As Boolean = True
@@ -575,22 +575,25 @@ Public Class spark2form
         If e.KeyChar() = "s" Or e.KeyChar = "S" Then
             Call Button1_Click(Button1456, e)
             e.Handled = True
-        ElseIf Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(8) Or e.KeyChar = ".") Then
+        ElseIf Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(8) Or e.KeyChar = "." Or e.KeyChar = "-") Then
             e.Handled = True
         End If
     End Sub
 
     ''' <summary>
-    ''' Runs on its own thread. Clearing writtencheck at the end lets the next key press start
-    ''' another send.
+    ''' Runs on the window's thread, as it reads the cells. Setting writtencheck at the end, also
+    ''' when a cell that is not a number stops the send, lets the next key press send again.
     ''' </summary>
     Private Sub gosend()
-        senddataout()
-        RaiseEvent writebyte()
-        If showing3dform Then
-            spark23dform.update3d()
-        End If
-        writtencheck = True
+        Try
+            senddataout()
+            RaiseEvent writebyte()
+            If showing3dform Then
+                spark23dform.update3d()
+            End If
+        Finally
+            writtencheck = True
+        End Try
     End Sub
 
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -601,13 +604,13 @@ Public Class spark2form
                 changedsite(keysitey * 18 + keysitex) = True
                 Dim i As Integer
                 For i = 0 To 251
+                    If Buttons(i).Text = "" Then
+                        Buttons(i).Text = cellvalue(sparkpage(i)).ToString
+                    End If
                     If CDbl(Buttons(i).Text) > max Then
                         max = CInt(Buttons(i).Text)
                     ElseIf CDbl(Buttons(i).Text) < min Then
                         min = CInt(Buttons(i).Text)
-                    End If
-                    If Buttons(i).Text = "" Then
-                        Buttons(i).Text = cellvalue(sparkpage(keysitey * 18 + keysitex)).ToString
                     End If
                     ' The first out-of-range cell is restored from its stored value, and the throw
                     ' skips sending. Later cells are not checked.
@@ -635,14 +638,11 @@ Public Class spark2form
                     If CDbl(Buttons(keysitey * 18 + keysitex).Text) > max Then
                         max = CInt((Buttons(keysitey * 18 + keysitex).Text))
                     End If
-                    ' writtencheck stays False until gosend finishes, so held keys start at most
-                    ' one send thread. Because senddataout reads every cell, steps made during a
-                    ' send go out with the next one.
+                    ' writtencheck stays False until gosend finishes. senddataout reads every
+                    ' cell, so each step goes out with the whole page.
                     If writtencheck Then
                         writtencheck = False
-                        gui = New System.Threading.Thread(AddressOf gosend)
-                        gui.IsBackground = True
-                        gui.Start()
+                        gosend()
                     End If
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
@@ -658,9 +658,7 @@ Public Class spark2form
                     End If
                     If writtencheck Then
                         writtencheck = False
-                        gui = New System.Threading.Thread(AddressOf gosend)
-                        gui.IsBackground = True
-                        gui.Start()
+                        gosend()
                     End If
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
@@ -871,6 +869,9 @@ Public Class spark2form
             For i = 18 To 251
                 Buttons(i).Enabled = False ' deaden all but cruise
             Next
+            minloadsite = 0
+            maxloadsite = 0
+            keysitey = 0
         End If
     End Sub
     ''' <summary>

@@ -56,6 +56,7 @@ Public Class targetafr3d
     End Sub
 
     Public Sub drawgraph()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub
@@ -95,7 +96,7 @@ Public Class targetafr3d
         Else
             Panel1.Visible = False
         End If
-        If pos2 > 216 Or pos2 < 0 Then
+        If pos2 > 215 Or pos2 < 0 Then
             Panel2.Visible = False
         Else
             Panel2.Visible = True
@@ -337,7 +338,7 @@ jump2:
         z = 1
         ' z starts at 1, so the division below never divides by zero, and an all-zero table draws
         ' flat.
-        For x = 18 To 234
+        For x = 18 To 233
             If page8(x) > z Then z = page8(x)
         Next
 
@@ -452,6 +453,7 @@ jump2:
     End Sub
 
     Public Sub update3d()
+        If m_Bitmap IsNot Nothing Then m_Bitmap.Dispose()
         m_Bitmap = MakeBitmap()
         Me.Invalidate()
     End Sub

@@ -54,7 +54,7 @@ Public Class GaugeTests
         Dim rows As New List(Of String)
         rows.Add("Log number,Time,RPM,Load,Engine temp,Air temp,Oxygen ADC,Voltage,Pulsewidth,Advance,Idle duty")
         For i As Integer = 0 To 400
-            rows.Add("0," & (i / 2).ToString("0.00") & "," & (1000 + i * 10) & ",20,80,25,120,14.1,3.5,15,20")
+            rows.Add("0," & (i / 2).ToString("0.00") & "," & If(i = 61, 9000, 1000 + i * 10) & ",20,80,25,120,14.1,3.5,15,20")
         Next
         For i As Integer = 0 To 20
             rows.Add("1," & (i / 2).ToString("0.00") & ",900,0,85,25,120,14.1,2.5,10,30")
@@ -70,6 +70,12 @@ Public Class GaugeTests
             viewer.Button10.PerformClick()
             Assert.True(viewer.Button9.Enabled)
             Assert.Equal(30, viewer.logstarttime)
+            Dim first As Bitmap = Picture(viewer.Panel2)
+            Dim spike As Boolean = False
+            For y As Integer = 0 To first.Height \ 2
+                spike = spike Or Red(first, 11, y)
+            Next
+            Assert.True(spike)
             viewer.Button13.PerformClick()
             Assert.True(viewer.Button14.Enabled)
             viewer.CheckBox1.Checked = True

@@ -29,7 +29,8 @@ Public Class MapTests
 
     ''' <summary>
     ''' On cell 20 (row 1, column 2) of page n: the ECU's value shown, a typed value and Enter,
-    ''' PageUp, a value out of range, save, the 3D view following the cursor and the live marker.
+    ''' PageUp, a value out of range, save, the 3D view following the cursor and the live marker;
+    ''' a step while another cell is blank is not sent, and the next one is.
     ''' </summary>
     Private Shared Sub EditorJob(Of T As Form, V As Form)(ByVal menu As Func(Of Rig, MenuItem), ByVal n As Integer, ByVal shown As Func(Of Integer, String), ByVal typed As String, ByVal stored As Integer, ByVal stepped As Integer, ByVal bad As String, ByVal message As String)
         Using rig As New Rig()
@@ -67,6 +68,12 @@ Public Class MapTests
 
             Dim marker As Control = editor.Controls.Find("Panel3", True)(0)
             rig.Until(Function() marker.Left = 90 + rpmbin * 42 And rpmbin > 1, 20)
+
+            Cell(editor, 22).Text = ""
+            Keys(editor, Windows.Forms.Keys.PageUp)
+            Cell(editor, 22).Text = shown(page(22))
+            Keys(editor, Windows.Forms.Keys.PageUp)
+            rig.Until(Function() page(21) <> before)
         End Using
     End Sub
 
@@ -93,6 +100,29 @@ Public Class MapTests
     <Fact>
     Public Sub TargetAfrMap()
         EditorJob(Of afrtargetmap, targetafr3d)(Function(r) r.main.MenuItem43, 8, Function(b) (10 + b * 0.0392).ToString("n1"), "13.2", 82, 84, "25", "Target AFR must be 10.0 to 20.0")
+    End Sub
+
+    ''' <summary>
+    ''' The fuel maps' time and duty-cycle views show rounded values; a save from them burns the
+    ''' steps as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub RoundedViewsSaveTheStoredSteps()
+        Using rig As New Rig()
+            Dim primary As Form2 = rig.Open(Of Form2)(rig.main.MenuItem8)
+            Dim secondary As fuel2form = rig.Open(Of fuel2form)(rig.main.MenuItem9)
+            Dim before() As Byte = CType(rig.ecu.pages(0).Clone(), Byte())
+            Dim before7() As Byte = CType(rig.ecu.pages(7).Clone(), Byte())
+            For Each editor As Form In New Form() {primary, secondary}
+                For view As Integer = 1 To 2
+                    CType(editor.Controls.Find("ComboBox1", True)(0), ComboBox).SelectedIndex = view
+                    CType(editor.Controls.Find("Button1456", True)(0), Button).PerformClick()
+                    rig.Served()
+                Next
+            Next
+            Assert.Equal(before, rig.ecu.burned(0))
+            Assert.Equal(before7, rig.ecu.burned(7))
+        End Using
     End Sub
 
     ''' <summary>

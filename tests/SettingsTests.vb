@@ -129,6 +129,11 @@ Public Class SettingsTests
             For Each c As Control In fuel.GroupBox1.Controls
                 If TypeOf c Is sites AndAlso CInt(c.Tag) < 18 Then Assert.False(c.Enabled)
             Next
+            w.CheckBox3.Checked = True
+            w.Button1.PerformClick()
+            rig.Served()
+            fuel.catchkeys(fuel, New KeyEventArgs(Keys.Up))
+            Assert.Equal(0, keysitey)
         End Using
     End Sub
 
@@ -196,6 +201,11 @@ Public Class SettingsTests
             w.CheckBox1.Checked = True
             w.Button1.PerformClick()
             rig.Until(Function() rig.ecu.burned(5)(162) = 7 And rig.ecu.burned(0)(30) = Math.Min(255, fuel * 2), 30)
+            w.NumericUpDown1.Value = 50
+            w.CheckBox1.Checked = False
+            w.Button1.PerformClick()
+            rig.Until(Function() rig.ecu.burned(5)(162) = 12, 30)
+            Assert.Equal(52, injres)
         End Using
     End Sub
 
@@ -211,6 +221,9 @@ Public Class SettingsTests
             rig.Answer("OK")
             w.Button1.PerformClick()
             Assert.Equal("Delta load thresholds must increase in value from left to right", rig.Said(0))
+            w.TextBox1.Text = ""
+            rig.Until(Function() w.TextBox100.Text = "Accelerating", 25)
+            rig.Until(Function() w.TextBox100.Text = "Constant speed", 25)
         End Using
     End Sub
 
