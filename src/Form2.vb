@@ -12,7 +12,6 @@ Public Class Form2
     Dim powerenable As Boolean = False
     Dim view As Integer = 0
     Dim loadedpage As Boolean = False
-    Dim writtencheck As Boolean = True
     Dim prevkeysitex As Integer
     Dim prevkeysitey As Integer
     Dim entered As Boolean = False
@@ -532,19 +531,15 @@ Public Class Form2
         End If
     End Sub
     ''' <summary>
-    ''' Runs on the window's thread, as it reads the cells. writtencheck is cleared before the call
-    ''' and set again here, also when a cell that is not a number stops the send.
+    ''' Runs on the window's thread, as it reads the cells; a cell that is not a number stops the
+    ''' send with the step key's own Catch.
     ''' </summary>
     Private Sub gosend()
-        Try
-            senddataout()
-            RaiseEvent writef1byte()
-            If showingfuel13d = True Then
-                fuel13dform.update3d()
-            End If
-        Finally
-            writtencheck = True
-        End Try
+        senddataout()
+        RaiseEvent writef1byte()
+        If showingfuel13d = True Then
+            fuel13dform.update3d()
+        End If
     End Sub
     'core 3d map keypress control
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -599,10 +594,7 @@ Public Class Form2
                         If Buttons((keysitey * 18) + keysitex).Text > max Then
                             max = Buttons((keysitey * 18) + keysitex).Text
                         End If
-                        If writtencheck = True Then
-                            writtencheck = False
-                            gosend()
-                        End If
+                        gosend()
                     End If
                     Buttons(((keysitey * 18) + keysitex)).SelectAll()
                 Catch
@@ -615,10 +607,7 @@ Public Class Form2
                         If Buttons((keysitey * 18) + keysitex).Text < min Then
                             min = Buttons((keysitey * 18) + keysitex).Text
                         End If
-                        If writtencheck = True Then
-                            writtencheck = False
-                            gosend()
-                        End If
+                        gosend()
                     End If
                     Buttons(((keysitey * 18) + keysitex)).SelectAll()
                 Catch ex As Exception

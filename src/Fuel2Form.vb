@@ -10,7 +10,6 @@ Public Class fuel2form
     Dim powerenable As Boolean = False
     Dim view As Integer = 0
     Dim loadedpage As Boolean = False
-    Dim writtencheck As Boolean = True
     Dim prevkeysitex As Integer
     Dim prevkeysitey As Integer
     Dim entered As Boolean = False
@@ -536,15 +535,11 @@ Public Class fuel2form
         End If
     End Sub
     Private Sub gosend()
-        Try
-            senddataout()
-            RaiseEvent writebyte()
-            If showingfuel23d = True Then
-                fuel23dform.update3d()
-            End If
-        Finally
-            writtencheck = True
-        End Try
+        senddataout()
+        RaiseEvent writebyte()
+        If showingfuel23d = True Then
+            fuel23dform.update3d()
+        End If
     End Sub
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim angle As Integer
@@ -597,12 +592,8 @@ Public Class fuel2form
                         If CType(Buttons((keysitey * 18) + keysitex).Text, Double) > max Then
                             max = CType(Buttons((keysitey * 18) + keysitex).Text, Integer)
                         End If
-                        ' gosend sends the step at once and sets writtencheck back when it
-                        ' finishes.
-                        If writtencheck = True Then
-                            writtencheck = False
-                            gosend()
-                        End If
+                        ' gosend sends the step at once.
+                        gosend()
 
                     End If
                     Buttons((keysitey * 18) + keysitex).SelectAll()
@@ -617,10 +608,7 @@ Public Class fuel2form
                         If CType(Buttons((keysitey * 18) + keysitex).Text, Double) < min Then
                             min = CType(Buttons((keysitey * 18) + keysitex).Text, Integer)
                         End If
-                        If writtencheck = True Then
-                            writtencheck = False
-                            gosend()
-                        End If
+                        gosend()
                     End If
                     Buttons((keysitey * 18) + keysitex).SelectAll()
                 Catch ex As Exception

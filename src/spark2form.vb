@@ -17,7 +17,6 @@ Public Class spark2form
     Dim t As System.Threading.Thread
     Dim traceenable, powerenable As Boolean
     Dim loadedpage As Boolean = False
-    Dim writtencheck As Boolean = True
     Dim prevkeysitex, prevkeysitey As Integer
     Dim entered As Boolean = False
     Dim minloadsite As Integer = 0
@@ -581,19 +580,15 @@ Public Class spark2form
     End Sub
 
     ''' <summary>
-    ''' Runs on the window's thread, as it reads the cells. Setting writtencheck at the end, also
-    ''' when a cell that is not a number stops the send, lets the next key press send again.
+    ''' Runs on the window's thread, as it reads the cells; a cell that is not a number stops the
+    ''' send with the step key's own Catch.
     ''' </summary>
     Private Sub gosend()
-        Try
-            senddataout()
-            RaiseEvent writebyte()
-            If showing3dform Then
-                spark23dform.update3d()
-            End If
-        Finally
-            writtencheck = True
-        End Try
+        senddataout()
+        RaiseEvent writebyte()
+        If showing3dform Then
+            spark23dform.update3d()
+        End If
     End Sub
 
     Public Sub catchkeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -638,12 +633,8 @@ Public Class spark2form
                     If CDbl(Buttons(keysitey * 18 + keysitex).Text) > max Then
                         max = CInt((Buttons(keysitey * 18 + keysitex).Text))
                     End If
-                    ' writtencheck stays False until gosend finishes. senddataout reads every
-                    ' cell, so each step goes out with the whole page.
-                    If writtencheck Then
-                        writtencheck = False
-                        gosend()
-                    End If
+                    ' senddataout reads every cell, so each step goes out with the whole page.
+                    gosend()
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch
@@ -656,10 +647,7 @@ Public Class spark2form
                     If CDbl(Buttons(keysitey * 18 + keysitex).Text) < min Then
                         min = CInt((Buttons(keysitey * 18 + keysitex).Text))
                     End If
-                    If writtencheck Then
-                        writtencheck = False
-                        gosend()
-                    End If
+                    gosend()
                 End If
                 Buttons(keysitey * 18 + keysitex).SelectAll()
             Catch ex As Exception
