@@ -19,13 +19,13 @@ Public Class Form5
         Dim pArray(5) As Point
         ' Needle outline around pivot (100,100), the centre of the 200x200 picture box, tip at
         ' (100,30).
-        pArray(0) = New Point(Int(97), Int(100) + 30)   'the first point
-        pArray(1) = New Point(Int(97), 100)
-        pArray(2) = New Point(Int(100), 30)
-        pArray(3) = New Point(Int(103), 100)
-        pArray(4) = New Point(Int(103), Int(100) + 30)
+        pArray(0) = New Point(97, 130)   'the first point
+        pArray(1) = New Point(97, 100)
+        pArray(2) = New Point(100, 30)
+        pArray(3) = New Point(103, 100)
+        pArray(4) = New Point(103, 130)
         ' Repeats the first point to close the outline.
-        pArray(5) = New Point(Int(97), Int(100) + 30)
+        pArray(5) = New Point(97, 130)
 
         'add all lines to path
         handIT.Path.AddLines(pArray)

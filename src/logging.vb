@@ -183,7 +183,7 @@ Private logoptions(24) As Integer
                     logstarttime = 0
 
                     selectedlog = 0
-                    TextBox3.Text = CStr(CInt(1))
+                    TextBox3.Text = "1"
                     drawgraph()
 
                     End If
@@ -212,7 +212,7 @@ Private logoptions(24) As Integer
         Dim mygraph As System.Drawing.Bitmap
 
         Dim graphx, graphy As New ArrayList
-        Dim x1, y1 As Integer
+        Dim x1 As Integer
 
         For x1 = 0 To 15
             graphx.Add(0)
@@ -346,7 +346,7 @@ Private logoptions(24) As Integer
             z = 20
         End If
         ' The log number is shown one-based.
-        TextBox3.Text = CStr(CInt(selectedlog + 1))
+        TextBox3.Text = CStr(selectedlog + 1)
         ' The seek above stops on the first row past logstarttime, still held in parts, so each
         ' pass takes the row in parts and reads the next one at its end.
         Do While CDbl(parts(1)) > logstarttime

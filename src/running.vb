@@ -55,12 +55,12 @@ Public Class running
 
         'VOLT HAND
         Dim pointsvolts As Point() = { _
-          New Point(Int(97), Int(100) + 30), _
-          New Point(Int(97), 100), _
-          New Point(Int(100), 30), _
-          New Point(Int(103), 100), _
-           New Point(Int(103), Int(100) + 30), _
-           New Point(Int(97), Int(100) + 30) _
+          New Point(97, 130), _
+          New Point(97, 100), _
+          New Point(100, 30), _
+          New Point(103, 100), _
+           New Point(103, 130), _
+           New Point(97, 130) _
         }
 
         'GRIP HAND
@@ -73,22 +73,22 @@ Public Class running
 
         'DUTY HAND
         Dim pointsduty As Point() = { _
-          New Point(Int(97), Int(100) + 30), _
-          New Point(Int(97), 100), _
-          New Point(Int(100), 30), _
-          New Point(Int(103), 100), _
-           New Point(Int(103), Int(100) + 30), _
-           New Point(Int(97), Int(100) + 30) _
+          New Point(97, 130), _
+          New Point(97, 100), _
+          New Point(100, 30), _
+          New Point(103, 100), _
+           New Point(103, 130), _
+           New Point(97, 130) _
         }
 
         'PW HAND
         Dim pointspw As Point() = { _
-          New Point(Int(97), Int(100) + 30), _
-          New Point(Int(97), 100), _
-          New Point(Int(100), 30), _
-          New Point(Int(103), 100), _
-           New Point(Int(103), Int(100) + 30), _
-           New Point(Int(97), Int(100) + 30) _
+          New Point(97, 130), _
+          New Point(97, 100), _
+          New Point(100, 30), _
+          New Point(103, 100), _
+           New Point(103, 130), _
+           New Point(97, 130) _
         }
 
         handSecond.Path.AddLines(pointsrpm)
