@@ -24,20 +24,17 @@ Partial Public Class Form1
 
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If calchanged Then
-        End If
-
         ' The save prompt appears only when changedcalib is exactly -1. A value of 0 or 1 closes
         ' the form without asking. This check and the log close sit outside the disposing test, so
         ' they run whenever Dispose is called, with either argument.
         If changedcalib = -1 Then
 
-            Dim IgnitionID As Integer
+            Dim answer As Integer
             ' DefaultButton1 makes Yes the default answer, so pressing Enter saves. MsgBox returns
             ' a MsgBoxResult, which is stored here as its integer value and compared with
             ' MsgBoxResult.Yes below.
-            IgnitionID = MsgBox("Do you want to save these settings to your PC?", MsgBoxStyle.DefaultButton1 + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Save calibration?")
-            If IgnitionID = MsgBoxResult.Yes Then
+            answer = MsgBox("Do you want to save these settings to your PC?", MsgBoxStyle.DefaultButton1 + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Save calibration?")
+            If answer = MsgBoxResult.Yes Then
                 ' Saving happens before the components and the base form are disposed, so the
                 ' form's settings can still be read.
                 savesettings()
