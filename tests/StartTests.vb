@@ -1,5 +1,5 @@
 ''' <summary>
-''' The build issue's job: the program starts.
+''' The program starts.
 ''' </summary>
 Public Class StartTests
     <Fact>
