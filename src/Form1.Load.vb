@@ -1,7 +1,7 @@
 Imports System.Threading
 Imports System.Windows.Forms.Form
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.io.ports
+Imports System.IO.Ports
 Imports System.Exception
 Imports System.Math
 Imports System.Drawing
@@ -82,7 +82,7 @@ Partial Public Class Form1
             Dim sr As Object = New System.IO.StreamReader(path & "\localsettings.cfg")
             Dim Burst As String
             sr.ReadLine()
-            Burst = sr.readline
+            Burst = sr.ReadLine
             ' Only an exact "C" selects Celsius. Any other text, or a missing line, leaves celsius
             ' False.
             If Burst = "C" Then
@@ -91,15 +91,15 @@ Partial Public Class Form1
                 celsius = False
             End If
             sr.ReadLine()
-            Burst = sr.readline
+            Burst = sr.ReadLine
             ' CInt throws on an empty or non-numeric line. The Catch then shows the message, but
             ' celsius and any key already read keep their new values.
             upkey = CInt(Burst)
             sr.ReadLine()
-            Burst = sr.readline
+            Burst = sr.ReadLine
             downkey = CInt(Burst)
 
-            sr.close()
+            sr.Close()
         Catch
             MsgBox("Can't locate locality settings file")
         End Try

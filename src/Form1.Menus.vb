@@ -222,7 +222,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub closewaitplease()
         If showingpleasewait = True Then
-            pleasewaitform.close()
+            pleasewaitform.Close()
             showingpleasewait = False
         End If
     End Sub
@@ -794,7 +794,7 @@ Partial Public Class Form1
         If showinginjop = False Then
             injectoropeningform = New injectoropening()
             injectoropeningform.MdiParent = Me
-            injectoropeningform.show()
+            injectoropeningform.Show()
             showinginjop = True
         Else
             injectoropeningform.BringToFront()

@@ -106,8 +106,8 @@ Public Class injtiming3d
         ' that, so the whole rpm axis spans about 208 px right and 120 px up. A step of a quarter
         ' of xtotal gives 52 px right and 30 up. The division is floating-point, and each result
         ' is rounded to Integer, so rounding adds up along the axis.
-        dotx(1) = (Dotx(0) + (((rpm(1) - rpm(0)) / xtotal) * xlenght))
-        doty(1) = (doty(0) - (Dotx(1) - Dotx(0)) * Math.Tan(Math.PI / 180 * angle))
+        dotx(1) = (dotx(0) + (((rpm(1) - rpm(0)) / xtotal) * xlenght))
+        doty(1) = (doty(0) - (dotx(1) - dotx(0)) * Math.Tan(Math.PI / 180 * angle))
 
         dotx(2) = (dotx(1) + (((rpm(2) - rpm(1)) / xtotal) * xlenght))
         doty(2) = (doty(1) - (dotx(2) - dotx(1)) * Math.Tan(Math.PI / 180 * angle))

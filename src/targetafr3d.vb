@@ -82,13 +82,13 @@ Public Class targetafr3d
     End Sub
 
     Private Sub moveblob()
-        ' The dot index is one row behind the table index. page8(rpmbin + Loadbin * 18) is drawn
-        ' at dot Loadbin * 18 + rpmbin - 18, so Loadbin 2 with rpmbin 5 reads table cell 41 and
-        ' sits on dot 23. Loadbin 0 or 13 falls outside 0 to 215, and the black marker is then
+        ' The dot index is one row behind the table index. page8(rpmbin + loadbin * 18) is drawn
+        ' at dot loadbin * 18 + rpmbin - 18, so loadbin 2 with rpmbin 5 reads table cell 41 and
+        ' sits on dot 23. loadbin 0 or 13 falls outside 0 to 215, and the black marker is then
         ' hidden.
-        pos = Loadbin * 18 + rpmbin - 18
+        pos = loadbin * 18 + rpmbin - 18
         ' The selected cell uses the same layout and is shown by the blue Panel2.
-        pos2 = Keysitey * 18 + Keysitex - 18
+        pos2 = keysitey * 18 + keysitex - 18
         If tracing And pos < 216 And pos > -1 Then
             ' Subtracting 4 centres the 8x8 marker on its grid point.
             Panel1.SetBounds(dotx(pos) - 4, doty(pos) - 4, Panel1.Width, Panel1.Height)
@@ -106,39 +106,39 @@ Public Class targetafr3d
         Dim temp As String
         ' Load rows 0 and 13 are labelled closed and open. Rows 1 to 12 read their percentage from
         ' page5(17..28), the same values MakeBitmap uses as yaxis.
-        If Keysitey = 0 Then
+        If keysitey = 0 Then
             temp = "closed"
             GoTo jump
         End If
 
-        If Keysitey = 13 Then
+        If keysitey = 13 Then
             temp = "open"
             GoTo jump
         End If
 
-        temp = page5(16 + Keysitey).ToString & "%"
+        temp = page5(16 + keysitey).ToString & "%"
 
 jump:
 
         ' The stored AFR is 10 + raw * 0.0392, so raw 128 shows 15.0 and raw 255 shows 20.0. RPM
         ' is stored in 50 rpm steps, so 60 reads 3000rpm.
-        Label3.Text = "Selected: (" & (page5(141 + Keysitex) * 50).ToString & "rpm, " & temp & ") = " & FormatNumber(10 + (page8(Keysitex + (Keysitey * 18))) * 0.0392, 1)
+        Label3.Text = "Selected: (" & (page5(141 + keysitex) * 50).ToString & "rpm, " & temp & ") = " & FormatNumber(10 + (page8(keysitex + (keysitey * 18))) * 0.0392, 1)
 
 
-        If Loadbin = 0 Then
+        If loadbin = 0 Then
             temp = "closed"
             GoTo jump2
         End If
 
-        If Loadbin = 13 Then
+        If loadbin = 13 Then
             temp = "open"
             GoTo jump2
         End If
 
-        temp = page5(16 + Loadbin).ToString & "%"
+        temp = page5(16 + loadbin).ToString & "%"
 
 jump2:
-        Label4.Text = "Running:  (" & (page5(141 + rpmbin) * 50).ToString & "rpm, " & temp & ") = " & FormatNumber(10 + (page8(rpmbin + (Loadbin * 18))) * 0.0392, 1)
+        Label4.Text = "Running:  (" & (page5(141 + rpmbin) * 50).ToString & "rpm, " & temp & ") = " & FormatNumber(10 + (page8(rpmbin + (loadbin * 18))) * 0.0392, 1)
 
     End Sub
 
