@@ -10,7 +10,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The status flags the status bar last showed, so that it is repainted only when one changes.
     ''' </summary>
-    Dim statusbits As Integer = -1
+    Dim shownflags As Integer = -1
 
     ''' <summary>
     ''' The serial worker, started by Form1_Load on a background thread. It serves control: 99
@@ -105,7 +105,7 @@ Partial Public Class Form1
         sdcardfound = (sd And 1) = 1
         SDloggingstatus = (sd And 2) = 2
         firstsample = True
-        statusbits = -1
+        shownflags = -1
         BeginInvoke(New MethodInvoker(AddressOf sdimagechange))
         BeginInvoke(New MethodInvoker(AddressOf UpdateConnecting3))
         BeginInvoke(New MethodInvoker(AddressOf UpdateSBConnected))
@@ -278,8 +278,8 @@ Partial Public Class Form1
 
         ' Secondary maps and map mode (bits 32 and 128) and the SD card flags show in the status bar.
         Dim panels As Integer = b(26) And 160 Or b(28) * 256
-        If panels <> statusbits Then
-            statusbits = panels
+        If panels <> shownflags Then
+            shownflags = panels
             BeginInvoke(New MethodInvoker(AddressOf sdimagechange))
             BeginInvoke(New MethodInvoker(AddressOf UpdateStatusBar))
         End If
