@@ -8,8 +8,8 @@ Imports System.IO
 ''' </summary>
 Module Module1
 
-    Public upkey As Integer = 33
-    Public downkey As Integer = 34
+    Public upkey As Integer = Keys.PageUp
+    Public downkey As Integer = Keys.PageDown
     ''' <summary>
     ''' Holds the resolution the maps were scaled for before the latest mspb save.
     ''' </summary>
