@@ -79,7 +79,7 @@ Partial Public Class Form1
         'load temp setting, and keys, from localsettings.cfg
 
         Try
-            Dim sr As Object = New System.IO.StreamReader(path & "\localsettings.cfg")
+            Dim sr As New System.IO.StreamReader(path & "\localsettings.cfg")
             Dim Burst As String
             sr.ReadLine()
             Burst = sr.ReadLine
